@@ -1,0 +1,56 @@
+Partial Class frmEditStrip
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbrFont As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbrSepFont As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbrBold As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbrItalic As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbrUnderline As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tbrStriked As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents txtEdit As System.Windows.Forms.TextBox
+    Friend WithEvents mnuStrip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuTextAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuImgAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddUTCTime As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddFL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLabel As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuTextEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChgFont As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChgFontColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuTextAddSign As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImage As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuImgRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImgReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddMinutes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuTextAddCheckMark As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextAddCircle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextAddStrikeout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextAddDiagonalStrikeout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextAddCross As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTextRemoveAttributes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblMousePos As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents mnuEditRoute As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNextFL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbrOnTop As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tbrClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuAddIvAcFL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNewIvAcFL As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddIvAcWaypoint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuImgAttrib As System.Windows.Forms.ToolStripMenuItem
+End Class
