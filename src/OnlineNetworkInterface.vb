@@ -44,7 +44,7 @@ Public Class OnlineNetworkInterface
     ''' <summary>
     ''' An empty path or a missing file leaves the current table as it is.
     ''' </summary>
-    Public Sub ParseData(ByVal sWhazzupFile As String, ByVal NetworkType As StripManager.StripDataSource)
+    Friend Sub ParseData(ByVal sWhazzupFile As String, ByVal NetworkType As StripManager.StripDataSource)
         If Busy Then Exit Sub
         Busy = True
         If sWhazzupFile = "" Then
@@ -179,7 +179,7 @@ Public Class OnlineNetworkInterface
         Dim Pilot As PilotType
 
         Select Case NetworkOnlineData
-            Case StripManager.StripDataSource.Vatsim, StripManager.StripDataSource.vPilot, StripManager.StripDataSource.Swift
+            Case StripManager.StripDataSource.SourceIVAO, StripManager.StripDataSource.LinkIVAO, StripManager.StripDataSource.FileIVAO
                 Dim separator() As String = sWhazzupRow.ToUpper.Split(":")
                 ' Short rows are header lines. "RELOAD = 2" gives 120 seconds, which replaces the
                 ' default 60. A smaller value is ignored.
@@ -263,7 +263,7 @@ Public Class OnlineNetworkInterface
             ' Different field positions. This branch reads up to index 38. The rating is used
             ' directly as a zero-based index. pob is always "0", and flighttype and software are
             ' always empty.
-            Case StripManager.StripDataSource.Ifvnp, StripManager.StripDataSource.Xivtrac, StripManager.StripDataSource.FSInn
+            Case StripManager.StripDataSource.SourceVATSIM, StripManager.StripDataSource.LinkVATSIM, StripManager.StripDataSource.FileVATSIM
                 Dim seperator() As String = sWhazzupRow.ToUpper.Split(":")
                 If Not (seperator.Count >= 10) Then
                     Pilot.callsign = ""

@@ -85,7 +85,7 @@ Module StripManager
 
     Public KeyTrigger As Long
 
-    Public gsCurrentSession As String
+    Public gsCurrentSession As String = ""
     Public gsSessionName As String
     Public sSessionPath As String
     Public sStripsSourcePath As String
@@ -147,6 +147,10 @@ Module StripManager
     Public Sub StartUp()
 
         sProgramFolder = My.Application.Info.DirectoryPath
+        sApplicationName = My.Application.Info.Title
+        ' Strips and images are saved as PNG.
+        sImageFormat = "png"
+        imgFmt = ImageFormat.Png
 
         'Set default AppData Folder
         sAppDataFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & System.IO.Path.DirectorySeparatorChar & "FlightStripManager"

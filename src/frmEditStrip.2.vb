@@ -2,7 +2,6 @@ Imports System.Runtime.InteropServices
 Imports System.Drawing.Drawing2D
 Imports System.IO.MemoryStream
 Imports Ionic.Zip
-Imports System.Text.Encoding
 
 
 Partial Public Class frmEditStrip

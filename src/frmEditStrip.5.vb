@@ -1,7 +1,6 @@
 Partial Public Class frmEditStrip
     Inherits Form
 
-    Public Property CurrentStrip As String
 
     Public Sub SaveStripData(ByRef CurrentStrip As myFlightStrip)
         Dim StripType As String = CurrentStrip.StripType

@@ -9,6 +9,7 @@ Partial Public Class frmManager
     Inherits System.Windows.Forms.Form
 
     Private f As Object
+    Private sSearch As String = ""
 
     Private Sub frmManager_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         Dim bFound As Boolean = False
@@ -17,22 +18,22 @@ Partial Public Class frmManager
         ' Only letters and digits are appended, so the Like pattern below never holds wildcard
         ' characters such as ? # or [.
         If (e.KeyChar >= "A"c And e.KeyChar <= "Z"c) Or (e.KeyChar >= "a"c And e.KeyChar <= "z"c) Or (e.KeyChar >= "0"c And e.KeyChar <= "9"c) Then
-            n &= e.KeyChar
+            sSearch &= e.KeyChar
         ElseIf e.KeyChar = CChar(ChrW(Keys.Back)) Then
             ' Backspace on a single character clears the search without running it again.
-            If n.Length > 1 Then
-                n = n.Substring(0, n.Length - 1)
+            If sSearch.Length > 1 Then
+                sSearch = sSearch.Substring(0, sSearch.Length - 1)
             Else
-                n = ""
+                sSearch = ""
                 Return
             End If
         ElseIf e.KeyChar = CChar(ChrW(Keys.Escape)) Then
-            n = ""
+            sSearch = ""
             Return
         End If
-        If Len(n) > 0 Then
+        If Len(sSearch) > 0 Then
             SuspendTimer()
-            UpdateLogLines("Searching " & n & "... strip")
+            UpdateLogLines("Searching " & sSearch & "... strip")
             For Each vCtl In Me.Controls.OfType(Of myStripHolder)
                 With vCtl
                     If .Tag <> "" Then
@@ -42,7 +43,7 @@ Partial Public Class frmManager
                             Dim strip As myFlightStrip = CType(.Controls(i), myFlightStrip)
                             ' This is a prefix match against the upper-cased text: typed "ab"
                             ' matches a callsign starting with AB.
-                            If strip.CallSign Like n.ToUpper & "*" Then
+                            If strip.CallSign Like sSearch.ToUpper & "*" Then
                                 .ScrollControlIntoView(strip)
                                 strip.Focus()
                                 bFound = True
@@ -58,7 +59,7 @@ Partial Public Class frmManager
             ' When nothing matches, the timer resumes, the text is cleared and a beep signals the
             ' miss.
             ResumeTimer()
-            n = ""
+            sSearch = ""
             Beep()
         End If
     End Sub

@@ -307,44 +307,44 @@ Partial Public Class frmManager
 
         With CurrentOnlineNetwork
             Select Case nManagerDataSource
-                Case StripDataSource.None
+                Case StripDataSource.SourceNONE
                     .NetworkWhazzupFile = ""
                     .OnlineStatusURL = ""
                     .RefreshInterval = 600
-                Case StripDataSource.IvAc
+                Case StripDataSource.SourceIVAO
                     .NetworkWhazzupFile = sRunningDataFolder & Path.DirectorySeparatorChar & "whazzupIVAO.tmp"
                     .OnlineStatusURL = iniConfig.ReadString("IVAO", "Whazzup", "http://www.ivao.aero/whazzup/status.txt")
                     .RefreshInterval = iniConfig.ReadInteger("IVAO", "Reload", 120)
                     ' Reload times have floors per network: 60 seconds for IVAO links and 120 for
                     ' VATSIM links.
                     If .RefreshInterval < 60 Then .RefreshInterval = 60
-                Case StripDataSource.IvAcNet
+                Case StripDataSource.LinkIVAO
                     .NetworkWhazzupFile = sRunningDataFolder & Path.DirectorySeparatorChar & "whazzupIVAO.tmp"
                     .OnlineStatusURL = iniConfig.ReadString("LinkIVAO", "Whazzup", "http://de1.www.ivao.aero/whazzup.txt.gz1")
                     .RefreshInterval = iniConfig.ReadInteger("LinkIVAO", "Reload", 120)
                     If .RefreshInterval < 60 Then .RefreshInterval = 60
-                Case StripDataSource.IvAcWww
+                Case StripDataSource.FileIVAO
                     .NetworkWhazzupFile = iniConfig.ReadString("FileIVAO", "Whazzup")
                     .OnlineStatusURL = ""
                     .RefreshInterval = iniConfig.ReadInteger("FileIVAO", "Reload", 20)
                     ' Any value under 15 becomes 10, so 10 to 14 are also lowered to 10.
                     If .RefreshInterval < 15 Then .RefreshInterval = 10
-                Case StripDataSource.VatSIM
+                Case StripDataSource.SourceVATSIM
                     .NetworkWhazzupFile = sRunningDataFolder & Path.DirectorySeparatorChar & "whazzupVATSIM.tmp"
                     .OnlineStatusURL = iniConfig.ReadString("VATSIM", "Whazzup", "http://usa-s1.vatsim.net/data/status.txt")
                     .RefreshInterval = iniConfig.ReadInteger("VATSIM", "Reload", 120)
                     If .RefreshInterval < 120 Then .RefreshInterval = 120
-                Case StripDataSource.VatSimNet
+                Case StripDataSource.LinkVATSIM
                     .NetworkWhazzupFile = sRunningDataFolder & Path.DirectorySeparatorChar & "whazzupVATSIM.tmp"
                     .OnlineStatusURL = iniConfig.ReadString("LinkVATSIM", "Whazzup", "http://info.vroute.net/vatsim-data.txt")
                     .RefreshInterval = iniConfig.ReadInteger("LinkVATSIM", "Reload", 120)
                     If .RefreshInterval < 120 Then .RefreshInterval = 120
-                Case StripDataSource.VatSimWww
+                Case StripDataSource.FileVATSIM
                     .NetworkWhazzupFile = iniConfig.ReadString("FileVATSIM", "Whazzup")
                     .OnlineStatusURL = ""
                     .RefreshInterval = iniConfig.ReadInteger("FileVATSIM", "Reload", 20)
                     If .RefreshInterval < 10 Then .RefreshInterval = 10
-                Case StripDataSource.Other
+                Case StripDataSource.SourceOTHER
                     .NetworkWhazzupFile = iniConfig.ReadString("OTHER", "Whazzup")
                     .OnlineStatusURL = ""
                     ' This source has no lower limit on its reload time.
@@ -369,7 +369,7 @@ Partial Public Class frmManager
         ' The same EnableInterface key drives chkIvAc or chkEuroScope depending on the network.
         ' The flag for the other network is not changed here.
         Select Case nManagerDataSource
-            Case StripDataSource.IvAc, StripDataSource.IvAcNet, StripDataSource.IvAcWww
+            Case StripDataSource.SourceIVAO, StripDataSource.LinkIVAO, StripDataSource.FileIVAO
                 chkIvAc = IIf(ini.ReadInteger("Settings", "EnableInterface", 0) = 1, True, False)
                 chkIvACAutoAddInOut = IIf(ini.ReadInteger("Settings", "IvACAutoAddInOut", 0) = 1, True, False)
                 nrIVAOautoaddInOut = ini.ReadInteger("Settings", "IVAOautoaddInOut", 20)
@@ -380,7 +380,7 @@ Partial Public Class frmManager
                 txtMacroIvAcAddress = iniConfig.ReadString("IVAO", "MacroIvAcAddress", "")
                 nrMacroIvAcPort = iniConfig.ReadInteger("IVAO", "MacroIvAcPort", "6811")
 
-            Case StripDataSource.VatSIM, StripDataSource.VatSimNet, StripDataSource.VatSimWww
+            Case StripDataSource.SourceVATSIM, StripDataSource.LinkVATSIM, StripDataSource.FileVATSIM
                 chkEuroScope = IIf(ini.ReadInteger("Settings", "EnableInterface", 0) = 1, True, False)
                 sRatings = iniConfig.ReadString("Ratings", "VATSIM", "OBS,P0,P1,P2,P3,P4,P5,P6,P7,P8,P9")
 

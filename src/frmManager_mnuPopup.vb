@@ -504,10 +504,10 @@ Partial Public Class frmManager
 
         ' Only the enable option that matches the current data source family is shown.
         Select Case nManagerDataSource
-            Case StripDataSource.SourceMACROIVAC, StripDataSource.SourceXSIMIVAC, StripDataSource.SourceSB4IVAC
+            Case StripDataSource.SourceIVAO, StripDataSource.LinkIVAO, StripDataSource.FileIVAO
                 mnuChkIvAc.Visible = True
                 mnuChkES.Visible = False
-            Case StripDataSource.SourceMACROES, StripDataSource.SourceXSIMES, StripDataSource.SourceSB4ES
+            Case StripDataSource.SourceVATSIM, StripDataSource.LinkVATSIM, StripDataSource.FileVATSIM
                 mnuChkIvAc.Visible = False
                 mnuChkES.Visible = True
             Case Else
