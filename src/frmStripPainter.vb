@@ -299,8 +299,8 @@ Public Class frmStripPainter
     ''' A right click cancels a shape still being drawn. It does nothing when no shape is pending.
     ''' </summary>
     Private Sub picCanvas_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picCanvas.MouseDown
-        ' See what is selected.
-        If e.Button = Windows.Forms.MouseButtons.Right Then
+        ' See what is selected. A right click during a left drag comes as Left Or Right on Mono.
+        If (e.Button And Windows.Forms.MouseButtons.Right) = Windows.Forms.MouseButtons.Right Then
             If m_NewDrawable Is Nothing Then
                 Exit Sub
             End If

@@ -56,59 +56,6 @@ Public Class frmSelectOnlineInstance
     Inherits Form
     Public lblPID As New Label
 End Class
-Public Class Drawable
-    Public LineWidth As Integer
-    Public ForeColor As Color
-    Public X1, Y1 As Integer
-    Public Overridable Sub Draw(g As Graphics)
-    End Sub
-    Public Function GetBounds() As Rectangle
-        Return Rectangle.Empty
-    End Function
-    Public Sub NewPoint(x As Integer, y As Integer)
-    End Sub
-    Public Function IsEmpty() As Boolean
-        Return True
-    End Function
-End Class
-Public Class DrawableImage
-    Inherits Drawable
-    Public Picture As Bitmap
-    Public Sub New(a As Integer, b As Integer, c As Integer, d As Integer)
-    End Sub
-End Class
-Public Class DrawableLine
-    Inherits Drawable
-    Public Sub New(f As Color, w As Integer, a As Integer, b As Integer, c As Integer, d As Integer)
-    End Sub
-End Class
-Public Class DrawableRectangle
-    Inherits Drawable
-    Public Sub New(f As Color, fi As Color, w As Integer, a As Integer, b As Integer, c As Integer, d As Integer)
-    End Sub
-End Class
-Public Class DrawablePicture
-    Public Sub New(c As Color)
-    End Sub
-    Public Sub Add(d As Drawable)
-    End Sub
-    Public Sub Remove(d As Drawable)
-    End Sub
-    Public Sub Delete(d As Drawable)
-    End Sub
-    Public Sub BringToFront(d As Drawable)
-    End Sub
-    Public Sub SendToBack(d As Drawable)
-    End Sub
-    Public Drawables As New List(Of Drawable)
-    Public SelectedDrawable As Drawable
-    Public Sub SelectObjectAt(x As Integer, y As Integer)
-    End Sub
-    Public Sub MoveSelectedDrawableToMouse(x As Integer, y As Integer)
-    End Sub
-    Public Sub Draw(g As Graphics)
-    End Sub
-End Class
 Partial Class frmEditStrip
     Public Sub ShowStrip(which As myFlightStrip)
     End Sub
