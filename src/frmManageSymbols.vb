@@ -439,7 +439,8 @@ Partial Public Class frmManageSymbols
 
         ' The shell confirmation may leave the file in place, so the existence check below decides
         ' whether to reload the list.
-        My.Computer.FileSystem.DeleteFile(sSymbolFullPath, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
+        ' FileIO.FileSystem, as Mono's My.Computer proxy hands this call to DeleteDirectory.
+        FileIO.FileSystem.DeleteFile(sSymbolFullPath, FileIO.UIOption.AllDialogs, FileIO.RecycleOption.SendToRecycleBin)
         If Not IO.File.Exists(sSymbolFullPath) Then
             ' Symbol removed
             LoadImages(StripManager.sImgFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & sCurrentFolder)

@@ -260,7 +260,12 @@ Public Class frmStripSetup
         If chkColorPicker.Checked Then
             Dim pb As Bitmap = chkColorPicker.Image
             Dim cr As Cursor
-            cr = New Cursor(pb.GetHicon)
+            ' Through an icon stream: under Mono a Cursor made straight from the GetHicon handle
+            ' is no X cursor, and pointing at the preview then fails with BadCursor.
+            Dim ms As New IO.MemoryStream
+            Icon.FromHandle(pb.GetHicon).Save(ms)
+            ms.Position = 0
+            cr = New Cursor(ms)
             Me.pb.Cursor = cr
             ToolTip1.SetToolTip(Me.pb, "Left Mouse Button Click to Pick Foreground Color, Right Mouse Button Click to Pick Background Color")
         Else

@@ -566,7 +566,9 @@ Public Class frmStripsSetsManager
             Exit Sub
         Else
             Try
-                My.Computer.FileSystem.DeleteFile(sImage, FileIO.UIOption.AllDialogs, _
+                ' FileIO.FileSystem, not My.Computer.FileSystem: Mono's proxy passes a file with UI
+                ' options on to DeleteDirectory, which throws.
+                FileIO.FileSystem.DeleteFile(sImage, FileIO.UIOption.AllDialogs, _
                                                   FileIO.RecycleOption.SendToRecycleBin)
             Catch ex As Exception
             End Try
@@ -576,7 +578,7 @@ Public Class frmStripsSetsManager
             Try
                 ' OnlyErrorDialogs avoids a second confirmation for the settings file once the
                 ' image is gone.
-                My.Computer.FileSystem.DeleteFile(sImage, FileIO.UIOption.OnlyErrorDialogs, _
+                FileIO.FileSystem.DeleteFile(sImage, FileIO.UIOption.OnlyErrorDialogs, _
                                                   FileIO.RecycleOption.SendToRecycleBin)
             Catch ex As Exception
             End Try
