@@ -19,4 +19,56 @@ Public Module TestHelpers
         Return home
     End Function
 
+    ''' <summary>
+    ''' Writes a w x h PNG of one colour and returns its path.
+    ''' </summary>
+    Public Function NewImage(folder As String, name As String, w As Integer, h As Integer, colour As Color) As String
+        Dim file As String = Path.Combine(folder, name)
+        Using bmp As New Bitmap(w, h)
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(colour)
+            End Using
+            bmp.Save(file, Imaging.ImageFormat.Png)
+        End Using
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's event the way Windows Forms does, through its protected On[Event].
+    ''' </summary>
+    Public Sub Raise(c As Control, eventName As String, e As EventArgs)
+        GetType(Control).GetMethod("On" & eventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance,
+                                   Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Answers, in turn, the modal dialogs that the next handler opens (InputBox, MessageBox, the colour
+    ''' dialog): a String is typed into the dialog's text box and OK is clicked; "!Caption"
+    ''' clicks that button instead; a Sub runs first (e.g. sets the colour) and OK is clicked.
+    ''' </summary>
+    Public Sub AnswerDialogs(ParamArray answers() As Object)
+        Dim pending As New Queue(Of Object)(answers)
+        Dim done As New HashSet(Of Form)
+        Dim ticker As New Timer With {.Interval = 50}
+        AddHandler ticker.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(
+                    Function(f) f.Modal AndAlso Not done.Contains(f) AndAlso f.GetType().Assembly IsNot GetType(StripManager).Assembly)
+                If dialog Is Nothing Then Exit Sub
+                done.Add(dialog)
+                Dim answer As Object = pending.Dequeue()
+                If pending.Count = 0 Then ticker.Dispose()
+                Dim caption As String = "OK"
+                If TypeOf answer Is [Delegate] Then
+                    CType(answer, [Delegate]).DynamicInvoke()
+                ElseIf CStr(answer).StartsWith("!") Then
+                    caption = CStr(answer).Substring(1)
+                Else
+                    dialog.Controls.OfType(Of TextBox)().Single().Text = CStr(answer)
+                End If
+                dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = caption).PerformClick()
+            End Sub
+        ticker.Start()
+    End Sub
+
 End Module
