@@ -1,13 +1,5 @@
 Public Class StripSetsTests
 
-    Private Shared Function RightClick(x As Integer, y As Integer) As MouseEventArgs
-        Return New MouseEventArgs(MouseButtons.Right, 1, x, y, 0)
-    End Function
-
-    Private Shared Function SetButton(f As frmStripsSetsManager, name As String) As RadioButton
-        Return f.flpButtons.Controls.Cast(Of RadioButton)().First(Function(b) b.Text = name)
-    End Function
-
     Private Shared Sub RightClickItem(f As frmStripsSetsManager, name As String)
         Dim r As Rectangle = f.ListView1.FindItemWithText(name).Bounds
         Raise(f.ListView1, "MouseDown", RightClick(r.X + r.Width \ 2, r.Y + r.Height \ 2))
@@ -40,16 +32,16 @@ Public Class StripSetsTests
             Assert.True(Directory.Exists(Path.Combine(sets, "SETB")))
 
             NewImage(Path.Combine(sets, "SETA"), "STRIPA.png", 40, 10, Color.Red)
-            Raise(SetButton(f, "SETA"), "MouseDown", RightClick(2, 2))
+            Raise(RadioNamed(f.flpButtons, "SETA"), "MouseDown", RightClick(2, 2))
             AnswerDialogs("SETC")
             f.mnuCloneGroup.PerformClick()
             Assert.True(File.Exists(Path.Combine(sets, "SETC", "STRIPA.png")))
 
             ' Only an empty set is removed.
-            Raise(SetButton(f, "SETA"), "MouseDown", RightClick(2, 2))
+            Raise(RadioNamed(f.flpButtons, "SETA"), "MouseDown", RightClick(2, 2))
             AnswerDialogs("!OK")
             f.mnuRemoveGroup.PerformClick()
-            Raise(SetButton(f, "SETB"), "MouseDown", RightClick(2, 2))
+            Raise(RadioNamed(f.flpButtons, "SETB"), "MouseDown", RightClick(2, 2))
             f.mnuRemoveGroup.PerformClick()
             Assert.Equal({"SETA", "SETC"}, f.flpButtons.Controls.Cast(Of RadioButton)().Select(Function(b) b.Text).OrderBy(Function(t) t))
         End Using
@@ -64,17 +56,16 @@ Public Class StripSetsTests
         Dim source As String = NewTempFolder()
         Dim notImage As String = Path.Combine(source, "NOTE.png")
         File.WriteAllText(notImage, "not an image")
-        Dim drop = Sub(f As frmStripsSetsManager, file As String) Raise(f.pb, "DragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {file}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
 
         Using f As New frmStripsSetsManager
             f.Show()
             AnswerDialogs("STRIPA")
-            drop(f, NewImage(source, "STRIPA.png", 400, 60, Color.Yellow))
+            DropFile(f.pb, NewImage(source, "STRIPA.png", 400, 60, Color.Yellow))
             ' The set's strips are 400 x 60 now, so the next image is resized; its name is taken.
             AnswerDialogs("!Yes", "STRIPA", "!OK", "STRIPB")
-            drop(f, NewImage(source, "B.png", 300, 40, Color.SkyBlue))
+            DropFile(f.pb, NewImage(source, "B.png", 300, 40, Color.SkyBlue))
             AnswerDialogs("!OK")
-            drop(f, notImage)
+            DropFile(f.pb, notImage)
             Assert.Equal(2, f.ListView1.Items.Count)
         End Using
 

@@ -1,13 +1,5 @@
 Public Class SymbolsTests
 
-    Private Shared Function RightClick(x As Integer, y As Integer) As MouseEventArgs
-        Return New MouseEventArgs(MouseButtons.Right, 1, x, y, 0)
-    End Function
-
-    Private Shared Function GroupButton(f As frmManageSymbols, name As String) As RadioButton
-        Return f.flpButtons.Controls.Cast(Of RadioButton)().First(Function(b) b.Text = name)
-    End Function
-
     <Fact>
     Public Sub AddsGroupsAndRefusesAUsedName()
         StartInTempAppData()
@@ -32,13 +24,12 @@ Public Class SymbolsTests
         Dim source As String = NewTempFolder()
         Using f As New frmManageSymbols
             f.Show()
-            GroupButton(f, "GRPA").PerformClick()
-            Dim drop = Sub(file As String) Raise(f.pb, "DragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {file}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
-            AnswerDialogs("SYMA")
-            drop(NewImage(source, "SYMA.png", 32, 32, Color.Red))
+            RadioNamed(f.flpButtons, "GRPA").PerformClick()
+                AnswerDialogs("SYMA")
+            DropFile(f.pb, NewImage(source, "SYMA.png", 32, 32, Color.Red))
             ' The name is taken, so it is asked again.
             AnswerDialogs("SYMA", "!OK", "SYMB")
-            drop(NewImage(source, "B.png", 24, 24, Color.Blue))
+            DropFile(f.pb, NewImage(source, "B.png", 24, 24, Color.Blue))
             Assert.Equal(2, f.ListView1.Items.Count)
         End Using
         Using symbol As New Bitmap(Path.Combine(group, "SYMB.png"))
@@ -66,14 +57,14 @@ Public Class SymbolsTests
         Using f As New frmManageSymbols
             f.Show()
             ' A group that holds a symbol is kept.
-            Raise(GroupButton(f, "GRPA"), "MouseDown", RightClick(2, 2))
+            Raise(RadioNamed(f.flpButtons, "GRPA"), "MouseDown", RightClick(2, 2))
             AnswerDialogs("!OK")
             f.mnuRemoveGroup.PerformClick()
             Dim r As Rectangle = f.ListView1.Items(0).Bounds
             Raise(f.ListView1, "MouseUp", RightClick(r.X + r.Width \ 2, r.Y + r.Height \ 2))
             f.mnuRemoveSymbol.PerformClick()
             Assert.Equal(0, f.ListView1.Items.Count)
-            Raise(GroupButton(f, "GRPA"), "MouseDown", RightClick(2, 2))
+            Raise(RadioNamed(f.flpButtons, "GRPA"), "MouseDown", RightClick(2, 2))
             f.mnuRemoveGroup.PerformClick()
             Assert.Equal(1, f.flpButtons.Controls.Count)
         End Using

@@ -41,6 +41,21 @@ Public Module TestHelpers
                                    Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 
+    Public Function RadioNamed(panel As Control, text As String) As RadioButton
+        Return panel.Controls.OfType(Of RadioButton)().First(Function(b) b.Text = text)
+    End Function
+
+    Public Function RightClick(x As Integer, y As Integer) As MouseEventArgs
+        Return New MouseEventArgs(MouseButtons.Right, 1, x, y, 0)
+    End Function
+
+    ''' <summary>
+    ''' Drops a file on a control, as Explorer does: a file list in the FileDrop format.
+    ''' </summary>
+    Public Sub DropFile(target As Control, file As String)
+        Raise(target, "DragDrop", New DragEventArgs(New DataObject(DataFormats.FileDrop, {file}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
     ''' <summary>
     ''' Answers, in turn, the modal dialogs that the next handler opens (InputBox, MessageBox, the colour
     ''' dialog): a String is typed into the dialog's text box and OK is clicked; "!Caption"
