@@ -195,7 +195,7 @@ Partial Public Class frmManager
         If sSourceTemplate <> "" Then
             stmp = sSourceTemplate
             myStrip.StripType = stmp.ToUpper
-            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".INI"
+            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini"
         Else
             stmp = GetStripType(myStrip.INIfile)
             myStrip.StripType = stmp.ToUpper

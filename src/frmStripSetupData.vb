@@ -43,6 +43,69 @@ Partial Public Class frmStripSetupData
     AddHandler Me.Load, AddressOf frmEditStrip_Load
   End Sub
 
+  ''' <summary>
+  ''' Opens the data file FileName in StripPath over the template image of the same name, so
+  ''' "EXAMPLE.tmp" is shown on EXAMPLE.png. The strip sits below the toolbar, which makes
+  ''' pbstripDelta the toolbar height.
+  ''' </summary>
+  Public Sub ShowStrip(ByVal StripPath As String, ByVal FileName As String)
+    sStripPath = StripPath
+    sStripName = Path.GetFileNameWithoutExtension(FileName)
+    sSourceStripFilename = sStripPath & Path.DirectorySeparatorChar & FileName
+    ' The image is copied so the template file is not held open while the form is shown.
+    Dim b As New Bitmap(sStripPath & Path.DirectorySeparatorChar & sStripName & "." & sImageFormat)
+    pbStrip = New PictureBox
+    With pbStrip
+      .Name = "pbStrip"
+      .Image = New Bitmap(b)
+      .SizeMode = PictureBoxSizeMode.AutoSize
+      .Location = New Point(0, ToolStrip1.Height)
+    End With
+    b.Dispose()
+    pbstripDelta = pbStrip.Top
+    AddHandler pbStrip.Paint, AddressOf Strip_Paint
+    AddHandler pbStrip.Click, AddressOf Strip_Click
+    AddHandler pbStrip.MouseWheel, AddressOf Text_MouseWheel
+    AddHandler pbStrip.MouseClick, AddressOf Strip_MouseClick
+    Me.Controls.Add(pbStrip)
+    SetupDataItems()
+    LoadStripData()
+    GenerateIconFromStrip()
+    ' thisForm_Paint cuts the window to the wider of the strip and the toolbar plus 50, so the
+    ' toolbar keeps its own width and sits at the right, where the close button gets its tab.
+    ToolStrip1.Dock = DockStyle.None
+    Dim prop As Integer = IIf(pbStrip.Width > ToolStrip1.Width + 50, pbStrip.Width, ToolStrip1.Width + 50)
+    ToolStrip1.Left = prop - ToolStrip1.Width
+    Me.ClientSize = New Size(prop, pbStrip.Height + ToolStrip1.Height)
+  End Sub
+
+  ''' <summary>
+  ''' The labels lie behind the strip, so a click on a drawn field goes to the label under it, as
+  ''' Text_MouseWheel does for the wheel; a left click brings it up to be dragged. A right click
+  ''' elsewhere opens the menu, and fields added from it are placed at that point.
+  ''' </summary>
+  Private Sub Strip_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Dim pr As New Point(e.X + pbStrip.Left, e.Y + pbStrip.Top)
+    For Each lbl As myDragLabel In Me.Controls.OfType(Of myDragLabel)()
+      If lbl.Bounds.Contains(pr) Then
+        Text_Selected(lbl, New MouseEventArgs(e.Button, e.Clicks, pr.X - lbl.Left, pr.Y - lbl.Top, e.Delta))
+        Exit Sub
+      End If
+    Next
+    If e.Button = MouseButtons.Right Then
+      clickPos = pr
+      mnuStrip.Show(pbStrip, e.Location)
+    End If
+  End Sub
+
+  Private Sub frmEditStrip_Load(ByVal sender As Object, ByVal e As EventArgs)
+    ' ShowStrip runs before the form loads and has already set up the data fields listed here.
+    LoadContextMenu()
+    StripDefaultFont = New Font("Tahoma", 10)
+    StripDefaultColor = Color.Black
+    StripFont = StripDefaultFont
+  End Sub
+
   Private Sub Sub_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
     If e.Button = MouseButtons.Left Then
       If MouseIsDown Then
@@ -384,6 +447,7 @@ Partial Public Class frmStripSetupData
               .Content = x(4)
             End With
             AddHandler ctrlDragResize.MouseClick, AddressOf Text_Selected
+            AddHandler ctrlDragResize.DoubleClick, AddressOf EditText
             AddHandler ctrlDragResize.MouseWheel, AddressOf Text_MouseWheel
             AddHandler ctrlDragResize.HasMoved, AddressOf Text_Moved
             Me.Controls.Add(ctrlDragResize)
@@ -598,6 +662,7 @@ Partial Public Class frmStripSetupData
     End With
     ToolTip1.SetToolTip(lbl, lbl.Scope)
     AddHandler lbl.MouseClick, AddressOf Text_Selected
+    AddHandler lbl.DoubleClick, AddressOf EditText
     AddHandler lbl.MouseWheel, AddressOf Text_MouseWheel
     AddHandler lbl.HasMoved, AddressOf Text_Moved
     Me.Controls.Add(lbl)

@@ -60,12 +60,6 @@ Partial Class frmEditStrip
     Public Sub ShowStrip(which As myFlightStrip)
     End Sub
 End Class
-Partial Class frmStripSetupData
-    Public Sub ShowStrip(a As String, b As String)
-    End Sub
-    Private Sub frmEditStrip_Load(sender As Object, e As EventArgs)
-    End Sub
-End Class
 Partial Class frmSelectImage
     Private Sub LabelResize_MouseDown(sender As Object, e As MouseEventArgs)
     End Sub

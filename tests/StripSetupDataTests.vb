@@ -1,0 +1,44 @@
+Imports System.Reflection
+
+Public Class StripSetupDataTests
+
+    Private Sub Mouse(target As Control, what As String, button As MouseButtons, x As Integer, y As Integer)
+        GetType(Control).GetMethod("OnMouse" & what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New MouseEventArgs(button, 1, x, y, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub AddsAndMovesDataFieldsAndSavesThemAsPlacedOnTheStrip()
+        StartInTempAppData()
+        Dim folder As String = NewTempFolder()
+        Using bmp As New Bitmap(400, 60)
+            bmp.Save(Path.Combine(folder, "DEP.png"), Imaging.ImageFormat.Png)
+        End Using
+        Dim data As String = Path.Combine(folder, "DEP.tmp")
+        File.WriteAllLines(data, {"@ROUTE_BREAK=30", "DATA|(10,5,44,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|%CSIGN%"})
+
+        Using f As New frmStripSetupData
+            f.ShowStrip(folder, "DEP.tmp")
+            f.Show()
+            Dim strip As Control = f.Controls("pbStrip")
+            ' A right click on the strip, then "Departure Aerodrome" from the menu.
+            Mouse(strip, "Click", MouseButtons.Right, 200, 30)
+            f.mnuStrip.Close()
+            f.mnuTextAdd.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Tag = "%DEP%").PerformClick()
+            ' A click on the drawn callsign brings its label up; it is then dragged 30 right, 10 down.
+            Mouse(strip, "Click", MouseButtons.Left, 15, 10)
+            Dim csign As myDragLabel = f.Controls.OfType(Of myDragLabel)().First(Function(l) l.Content = "%CSIGN%")
+            Cursor.Position = New Point(500, 500)
+            Mouse(csign, "Down", MouseButtons.Left, 5, 5)
+            Cursor.Position = New Point(530, 510)
+            Mouse(csign, "Move", MouseButtons.Left, 35, 15)
+            Mouse(csign, "Up", MouseButtons.Left, 35, 15)
+            f.Close()
+        End Using
+
+        Dim lines() As String = File.ReadAllLines(data)
+        Assert.Equal("@ROUTE_BREAK=30", lines(0))
+        Assert.StartsWith("DATA|(40,15,", lines.Single(Function(l) l.EndsWith("|%CSIGN%")))
+        Assert.Matches("^DATA\|\(200,\d+,\d+,\d+\)\|\(.+\)\|\(-16777216,0,0,0,0,0,,,,\)\|%DEP%$", lines.Single(Function(l) l.EndsWith("|%DEP%")))
+    End Sub
+
+End Class
