@@ -35,7 +35,7 @@ Partial Public Class frmLayoutTemplate
             .Text = "Magnify Strip Callsign"
             .BackgroundImage = Nothing
             .ImageList = iList
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkIvAcES
@@ -43,7 +43,7 @@ Partial Public Class frmLayoutTemplate
             .Text = "Sw Interface"
             .BackgroundImage = Nothing
             .ImageList = iList
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkAutoRemove
@@ -51,7 +51,7 @@ Partial Public Class frmLayoutTemplate
             .Text = "Auto Remove"
             .BackgroundImage = Nothing
             .ImageList = iList
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkIvAcRemote
@@ -59,7 +59,7 @@ Partial Public Class frmLayoutTemplate
             .Size = New Drawing.Size(270, 35)
             .Text = "MacroIvAc Remote"
             .BackgroundImage = Nothing
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkAutoSelect
@@ -67,7 +67,7 @@ Partial Public Class frmLayoutTemplate
             .Size = New Drawing.Size(250, 35)
             .Text = "Select Traffic"
             .BackgroundImage = Nothing
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkAutoShow
@@ -75,7 +75,7 @@ Partial Public Class frmLayoutTemplate
             .Size = New Drawing.Size(250, 35)
             .Text = "Show Strip"
             .BackgroundImage = Nothing
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkIvACAutoAddInOut
@@ -83,7 +83,7 @@ Partial Public Class frmLayoutTemplate
             .Size = New Drawing.Size(250, 35)
             .Text = "Add Strip by In/Out"
             .BackgroundImage = Nothing
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         With chkAutoAddOnSelect
@@ -91,7 +91,7 @@ Partial Public Class frmLayoutTemplate
             .Size = New Drawing.Size(250, 35)
             .Text = "Add on Select"
             .BackgroundImage = Nothing
-            AddHandler .CheckStateChanged, AddressOf chkIvAcEsToggleImage
+            AddHandler .CheckedChanged, AddressOf chkIvAcEsToggleImage
         End With
 
         ' Each toggle is called once here so it starts with the image for its current state. The
@@ -449,7 +449,9 @@ Partial Public Class frmLayoutTemplate
 
                 Dim sFile As String = StripManager.sLayoutTemplateFolder + Path.DirectorySeparatorChar + lstLayouts.SelectedItems(f) + ".ini"
                 Try
-                    My.Computer.FileSystem.DeleteFile(sFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                    ' FileIO.FileSystem, not My.Computer.FileSystem: on Mono this overload of the My
+                    ' proxy deletes a directory of that name, so the .ini stayed behind.
+                    FileIO.FileSystem.DeleteFile(sFile, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                 Catch ex As Exception
 
                 End Try

@@ -93,8 +93,9 @@ Partial Public Class frmManager
             m_WorkerList.Remove(bgwDownloader)
             bgwDownloader = Nothing
             Thread.Sleep(100)
-            infoIcon.Visible = False
         End If
+        ' The tray icon goes for every source; with None it stayed in the tray after the board.
+        infoIcon.Visible = False
         ' do we have a strip editor still open?
         RemoveStripEditingForm("")
         ' do we have still a printing form open?

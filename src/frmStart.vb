@@ -561,7 +561,7 @@ Public Class frmStart
         For Each ctrl As Control In Me.Controls
             If TypeOf ctrl Is Panel AndAlso ctrl.Name <> pnlappbar.Name Then ctrl.Visible = False
         Next
-        lblInfoHover.Text = "Select an option"
+        lblInfoOp.Text = "Select an option"
     End Sub
     Private Sub btnDeleteCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteCancel.Click
         btnDeleteConfirm.Visible = False

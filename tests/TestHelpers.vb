@@ -12,6 +12,13 @@ Public Module TestHelpers
         Return folder
     End Function
 
+    ''' <summary>
+    ''' Runs a form's own Private Click handler, as a click on that button does.
+    ''' </summary>
+    Public Sub Click(form As Form, handler As String)
+        form.GetType().GetMethod(handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {form, EventArgs.Empty})
+    End Sub
+
     Public Function StartInTempAppData() As String
         Dim home As String = NewTempFolder()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)

@@ -1,0 +1,152 @@
+Public Class StartWindowTests
+
+    ''' <summary>
+    ''' A layout template TOWER on the strip set TWR (one strip image, no online data), and the start
+    ''' window shown over it. "Settings" as the last function skips the start pause.
+    ''' </summary>
+    Private Shared Function ShowStart(ParamArray sessions() As String) As frmStart
+        StartInTempAppData()
+        Dim strips As String = Path.Combine(StripManager.sStripTemplateFolder, "TWR")
+        Directory.CreateDirectory(strips)
+        Using b As New Bitmap(400, 60)
+            b.Save(Path.Combine(strips, "DEP.png"))
+        End Using
+        Dim template As String = Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER.ini")
+        File.WriteAllText(template, "[Settings]" & vbCrLf & "Name=TOWER" & vbCrLf & "Strips=TWR" & vbCrLf & "OnlineDataSource=1" & vbCrLf)
+        For Each name As String In sessions
+            Directory.CreateDirectory(Path.Combine(StripManager.sSessionsFolder, name))
+            File.Copy(template, Path.Combine(StripManager.sSessionsFolder, name, "Manager.ini"))
+        Next
+        StripManager.sMainFunction = "Settings"
+        Dim start As New frmStart
+        start.Show()
+        Return start
+    End Function
+
+    ''' <summary>
+    ''' Closes the board the start window opened; the board then shows a new start window.
+    ''' </summary>
+    Private Shared Function CloseBoard() As frmStart
+        Application.OpenForms.OfType(Of frmManager)().Single().Close()
+        Return Application.OpenForms.OfType(Of frmStart)().Single()
+    End Function
+
+    <Fact>
+    Public Sub NewSessionCopiesTheTemplateAndItsStripSetOpensTheBoardAndComesBack()
+        Dim start As frmStart = ShowStart()
+        Click(start, "btnNew_Click")
+        Click(start, "btnStartNew_Click")
+
+        Dim session As String = Path.Combine(StripManager.sSessionsFolder, StripManager.gsSessionName)
+        Assert.StartsWith("TOWER - ", StripManager.gsSessionName)
+        Assert.Contains("Strips=TWR", File.ReadAllText(Path.Combine(session, "Manager.ini")))
+        Assert.True(File.Exists(Path.Combine(session, "Strips", "DEP.png")))
+        Assert.True(start.IsDisposed)
+
+        Dim back As frmStart = CloseBoard()
+        Assert.True(back.pnlNew.Visible)
+        back.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub OpenOpensTheSelectedSession()
+        Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
+        start.lstSessions.SelectedItems.Clear()
+        start.lstSessions.SelectedItem = "TOWER EVENING"
+        Click(start, "btnOpenSession_Click")
+
+        Assert.Equal("TOWER EVENING", StripManager.gsCurrentSession)
+        Assert.Equal(Path.Combine(StripManager.sSessionsFolder, "TOWER EVENING"), StripManager.sSessionPath)
+        CloseBoard().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub CloneCopiesTheSessionAndOpensTheCopy()
+        Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
+        start.lstSessions.SelectedItems.Clear()
+        start.lstSessions.SelectedItem = "GROUND"
+        Click(start, "btnCloneSession_Click")
+
+        Assert.StartsWith("GROUND - ", StripManager.gsSessionName)
+        Assert.Equal(Path.Combine(StripManager.sSessionsFolder, StripManager.gsSessionName), StripManager.sSessionPath)
+        Assert.True(File.Exists(Path.Combine(StripManager.sSessionPath, "Manager.ini")))
+        Assert.True(Directory.Exists(Path.Combine(StripManager.sSessionsFolder, "GROUND")))
+        CloseBoard().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RenameAsksAgainForAUsedNameThenRenames()
+        Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
+        start.lstSessions.SelectedItems.Clear()
+        start.lstSessions.SelectedItem = "TOWER EVENING"
+        ' Answers the input box with each name in turn and closes the message boxes between.
+        Dim answers As New Queue(Of String)({"GROUND", "TOWER LATE"})
+        Dim messages As Integer = 0
+        Dim answer As New Timer With {.Interval = 50}
+        AddHandler answer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Modal Then Continue For
+                    Dim box As TextBox = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+                    If box Is Nothing Then
+                        messages += 1
+                        f.Close()
+                    Else
+                        box.Text = answers.Dequeue()
+                        f.AcceptButton.PerformClick()
+                    End If
+                Next
+            End Sub
+        answer.Start()
+        Click(start, "btnRenameSession_Click")
+        answer.Dispose()
+
+        Assert.Equal(1, messages)
+        Assert.Equal(New String() {"GROUND", "TOWER LATE"}, start.lstSessions.Items.Cast(Of String)().ToArray())
+        Assert.True(Directory.Exists(Path.Combine(StripManager.sSessionsFolder, "TOWER LATE")))
+        Assert.False(Directory.Exists(Path.Combine(StripManager.sSessionsFolder, "TOWER EVENING")))
+        start.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesEverySelectedSession()
+        Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING", "APPROACH")
+        start.lstSessions.SelectedItems.Clear()
+        start.lstSessions.SelectedItems.Add("GROUND")
+        start.lstSessions.SelectedItems.Add("TOWER EVENING")
+        Click(start, "btnDeleteSession_Click")
+        Click(start, "btnDeleteConfirm_Click")
+
+        Assert.Equal(New String() {"APPROACH"}, start.lstSessions.Items.Cast(Of String)().ToArray())
+        Assert.Equal({Path.Combine(StripManager.sSessionsFolder, "APPROACH")}, Directory.GetDirectories(StripManager.sSessionsFolder))
+        start.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub EachTileShowsItsPanelAndBackReturnsToTheTiles()
+        Dim start As frmStart = ShowStart("GROUND")
+        Click(start, "btnOpen_Click")
+        Assert.True(start.pnlOpen.Visible)
+        Click(start, "btnSwitchNew_Click")
+        Assert.True(start.pnlNew.Visible)
+        Assert.False(start.pnlOpen.Visible)
+        Click(start, "btnBack_Click")
+        Assert.False(start.pnlNew.Visible)
+        Assert.Equal("Select an option", start.lblInfoOp.Text)
+
+        Click(start, "btnSetup_Click")
+        Assert.True(start.pnlSettings.Visible)
+        Click(start, "btnCredits_Click")
+        Assert.True(start.pnlCredits.Visible)
+        Click(start, "btnThankYou_Click")
+        Assert.False(start.pnlCredits.Visible)
+        Click(start, "btnBack_Click")
+
+        Click(start, "btnClose_Click")
+        Assert.True(start.pnlExit.Visible And start.btnYes.Visible)
+        Click(start, "btnNo_Click")
+        Assert.False(start.pnlExit.Visible Or start.btnYes.Visible)
+        start.Dispose()
+    End Sub
+
+End Class
