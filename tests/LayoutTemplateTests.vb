@@ -11,11 +11,8 @@ Public Class LayoutTemplateTests
         StartInTempAppData()
         Dim strips As String = Path.Combine(StripManager.sStripTemplateFolder, "TWR")
         Directory.CreateDirectory(strips)
-        For Each strip As String In {"ARR", "DEP"}
-            Using b As New Bitmap(400, 60)
-                b.Save(Path.Combine(strips, strip & ".png"))
-            End Using
-        Next
+        NewImage(strips, "ARR.png", 400, 60, Color.Khaki)
+        NewImage(strips, "DEP.png", 400, 60, Color.LightBlue)
         For Each name As String In templates
             File.WriteAllText(Path.Combine(StripManager.sLayoutTemplateFolder, name & ".ini"), Tower.Replace("TOWER", name))
             Directory.CreateDirectory(Path.Combine(StripManager.sLayoutTemplateFolder, name))
@@ -31,7 +28,7 @@ Public Class LayoutTemplateTests
 
     Private Shared Sub LabelBay(f As frmLayoutTemplate, label As String)
         f.txtLabel.Text = label
-        f.GetType().GetMethod("txtLabel_LostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f, EventArgs.Empty})
+        Raise(f.txtLabel, "LostFocus", EventArgs.Empty)
     End Sub
 
     <Fact>

@@ -8,9 +8,7 @@ Public Class StartWindowTests
         StartInTempAppData()
         Dim strips As String = Path.Combine(StripManager.sStripTemplateFolder, "TWR")
         Directory.CreateDirectory(strips)
-        Using b As New Bitmap(400, 60)
-            b.Save(Path.Combine(strips, "DEP.png"))
-        End Using
+        NewImage(strips, "DEP.png", 400, 60, Color.LightBlue)
         Dim template As String = Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER.ini")
         File.WriteAllText(template, "[Settings]" & vbCrLf & "Name=TOWER" & vbCrLf & "Strips=TWR" & vbCrLf & "OnlineDataSource=1" & vbCrLf)
         For Each name As String In sessions
@@ -79,29 +77,10 @@ Public Class StartWindowTests
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
         start.lstSessions.SelectedItems.Clear()
         start.lstSessions.SelectedItem = "TOWER EVENING"
-        ' Answers the input box with each name in turn and closes the message boxes between.
-        Dim answers As New Queue(Of String)({"GROUND", "TOWER LATE"})
-        Dim messages As Integer = 0
-        Dim answer As New Timer With {.Interval = 50}
-        AddHandler answer.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not f.Modal Then Continue For
-                    Dim box As TextBox = f.Controls.OfType(Of TextBox)().FirstOrDefault()
-                    If box Is Nothing Then
-                        messages += 1
-                        f.Close()
-                    Else
-                        box.Text = answers.Dequeue()
-                        f.AcceptButton.PerformClick()
-                    End If
-                Next
-            End Sub
-        answer.Start()
+        ' The used name is refused with a message, then the free one is taken.
+        AnswerDialogs("GROUND", "!OK", "TOWER LATE")
         Click(start, "btnRenameSession_Click")
-        answer.Dispose()
 
-        Assert.Equal(1, messages)
         Assert.Equal(New String() {"GROUND", "TOWER LATE"}, start.lstSessions.Items.Cast(Of String)().ToArray())
         Assert.True(Directory.Exists(Path.Combine(StripManager.sSessionsFolder, "TOWER LATE")))
         Assert.False(Directory.Exists(Path.Combine(StripManager.sSessionsFolder, "TOWER EVENING")))
