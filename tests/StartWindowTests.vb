@@ -29,6 +29,13 @@ Public Class StartWindowTests
         Return Application.OpenForms.OfType(Of frmStart)().Single()
     End Function
 
+    Private Shared Sub Pick(start As frmStart, ParamArray sessions() As String)
+        start.lstSessions.SelectedItems.Clear()
+        For Each name As String In sessions
+            start.lstSessions.SelectedItems.Add(name)
+        Next
+    End Sub
+
     <Fact>
     Public Sub NewSessionCopiesTheTemplateAndItsStripSetOpensTheBoardAndComesBack()
         Dim start As frmStart = ShowStart()
@@ -49,8 +56,7 @@ Public Class StartWindowTests
     <Fact>
     Public Sub OpenOpensTheSelectedSession()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
-        start.lstSessions.SelectedItems.Clear()
-        start.lstSessions.SelectedItem = "TOWER EVENING"
+        Pick(start, "TOWER EVENING")
         Click(start, "btnOpenSession_Click")
 
         Assert.Equal("TOWER EVENING", StripManager.gsCurrentSession)
@@ -61,8 +67,7 @@ Public Class StartWindowTests
     <Fact>
     Public Sub CloneCopiesTheSessionAndOpensTheCopy()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
-        start.lstSessions.SelectedItems.Clear()
-        start.lstSessions.SelectedItem = "GROUND"
+        Pick(start, "GROUND")
         Click(start, "btnCloneSession_Click")
 
         Assert.StartsWith("GROUND - ", StripManager.gsSessionName)
@@ -75,8 +80,7 @@ Public Class StartWindowTests
     <Fact>
     Public Sub RenameAsksAgainForAUsedNameThenRenames()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
-        start.lstSessions.SelectedItems.Clear()
-        start.lstSessions.SelectedItem = "TOWER EVENING"
+        Pick(start, "TOWER EVENING")
         ' The used name is refused with a message, then the free one is taken.
         AnswerDialogs("GROUND", "!OK", "TOWER LATE")
         Click(start, "btnRenameSession_Click")
@@ -90,9 +94,7 @@ Public Class StartWindowTests
     <Fact>
     Public Sub DeleteRemovesEverySelectedSession()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING", "APPROACH")
-        start.lstSessions.SelectedItems.Clear()
-        start.lstSessions.SelectedItems.Add("GROUND")
-        start.lstSessions.SelectedItems.Add("TOWER EVENING")
+        Pick(start, "GROUND", "TOWER EVENING")
         Click(start, "btnDeleteSession_Click")
         Click(start, "btnDeleteConfirm_Click")
 
