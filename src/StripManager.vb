@@ -449,8 +449,9 @@ Module StripManager
 
         Dim StripFile As String
         ' Drops the last four characters, assuming a dot and a three-letter extension. "strip.png"
-        ' maps to "strip.ini". A source shorter than four characters throws.
-        StripFile = sSource.Substring(0, sSource.Length - 4) & ".ini"
+        ' maps to "strip.INI", the name myFlightStrip gives a strip's own settings. A source shorter
+        ' than four characters throws.
+        StripFile = sSource.Substring(0, sSource.Length - 4) & ".INI"
         If FileExists(StripFile) Then
             Dim contents As String = System.IO.File.ReadAllText(StripFile)
             Splitter = contents.Split(Environment.NewLine)

@@ -199,7 +199,7 @@ Partial Public Class frmManager
         Else
             stmp = GetStripType(myStrip.INIfile)
             myStrip.StripType = stmp.ToUpper
-            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".INI"
+            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini"
         End If
 
         ToolTipStrips.SetToolTip(myStrip, myStrip.CallSign & "  (" & stmp & ")")

@@ -709,9 +709,11 @@ Partial Public Class frmManager
 #End Region
     ''' <summary>
     ''' Runs on every disposal, including the missing-config exit in Load, so the start form always
-    ''' comes back.
+    ''' comes back. It runs as the window goes, before Disposed: the application ends when no other
+    ''' form is open then (seen on Mono), so the start form must be there already.
     ''' </summary>
-    Private Sub frmManager_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub frmManager_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
+        If Me.RecreatingHandle Then Exit Sub
         Dim sf As New frmStart
         sf.Show()
     End Sub

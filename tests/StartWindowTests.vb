@@ -54,14 +54,23 @@ Public Class StartWindowTests
     End Sub
 
     <Fact>
-    Public Sub OpenOpensTheSelectedSession()
+    Public Sub OpenOpensTheSelectedSessionWithItsStrips()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
+        ' A strip of type DEP in the first bay, as the board keeps it.
+        Dim session As String = Path.Combine(StripManager.sSessionsFolder, "TOWER EVENING")
+        Dim bay As String = Directory.CreateDirectory(Path.Combine(session, "TEMP_00.00")).FullName
+        NewImage(bay, "DLH4.png", 400, 60, Color.LightBlue)
+        File.WriteAllText(Path.Combine(bay, "DLH4.INI"), "#DEP" & vbLf)
+        File.WriteAllText(Path.Combine(Directory.CreateDirectory(Path.Combine(session, "Strips")).FullName, "DEP.ini"), "#DEP" & vbLf)
+        File.WriteAllText(Path.Combine(session, "Sequence.ini"), "[Order.00.00]" & vbLf & "0=DLH4" & vbLf)
         Pick(start, "TOWER EVENING")
         Click(start, "btnOpenSession_Click")
 
         Assert.Equal("TOWER EVENING", StripManager.gsCurrentSession)
-        Assert.Equal(Path.Combine(StripManager.sSessionsFolder, "TOWER EVENING"), StripManager.sSessionPath)
+        Dim board As frmManager = Application.OpenForms.OfType(Of frmManager)().Single()
+        Assert.Equal({"DLH4"}, board.Controls.OfType(Of myStripHolder)().SelectMany(Function(h) h.Controls.OfType(Of myFlightStrip)()).Select(Function(s) s.CallSign).ToArray())
         CloseBoard().Dispose()
+        Assert.True(Directory.Exists(session))
     End Sub
 
     <Fact>
