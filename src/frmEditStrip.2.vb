@@ -40,6 +40,62 @@ Partial Public Class frmEditStrip
     End Sub
 #End Region
 
+    Private Sub frmEditStrip_Load(sender As Object, e As System.EventArgs) Handles Me.Load
+        ' Runs on the first Show in ShowStrip, once pbStrip exists: SetupControls reads its width.
+        knownColorsHashtable = BuildKnownColorsHashtable()
+        iniManager = New Org.Mentalis.Files.IniReader(sManagerConfigIni)
+        Me.KeyPreview = True
+        ' New texts take the default font and colour of the session's layout.
+        StripDefaultFont = StringToFont(iniManager.ReadString("Settings", "DefaultFont", FontToString(New Font("Tahoma", 22))))
+        StripDefaultColor = Color.FromArgb(iniManager.ReadInteger("Settings", "DefaultFontColor", Color.Black.ToArgb))
+        StripFont = StripDefaultFont
+        SetupControls()
+        AddHandler ToolStrip1.MouseMove, AddressOf Sub_MouseMove
+        AddHandler ToolStrip1.MouseDown, AddressOf Sub_MouseDown
+        tbrOnTop.Checked = (iniManager.ReadInteger("Default", "TopMost", 0) <> 0)
+        MakeTopMost(Me.Handle, tbrOnTop.Checked)
+        RestorePosition(Me, ApplicationConfigFilename, "EditStrip")
+    End Sub
+
+    ''' <summary>
+    ''' Shows the strip for editing, saving first the strip being left.
+    ''' </summary>
+    Public Sub ShowStrip(which As myFlightStrip)
+        If ManagerStrip IsNot Nothing Then SaveStrip()
+        ManagerStrip = which
+        CurrentStrip = which.CallSign
+        ' The labels, symbols and strip picture of the strip being left go.
+        txtEdit.Visible = False
+        SelectedLabel = Nothing
+        SelectedImage = Nothing
+        For Each ctrl As Control In Controls.OfType(Of Control)().Where(Function(c) TypeOf c Is myDragLabel OrElse TypeOf c Is myDragResizePictureBox OrElse c Is pbStrip).ToList()
+            Controls.Remove(ctrl)
+            ctrl.Dispose()
+        Next
+
+        ' The strip is edited on its template image, at full size, just below the toolbar.
+        pbstripDelta = ToolStrip1.Height
+        pbStrip = New PictureBox
+        Using skeleton As Image = Image.FromFile(sSessionPath & IO.Path.DirectorySeparatorChar & "Strips" & IO.Path.DirectorySeparatorChar & which.StripType & "." & sImageFormat)
+            pbStrip.Image = New Bitmap(skeleton)
+        End Using
+        With pbStrip
+            .SizeMode = PictureBoxSizeMode.AutoSize
+            .Location = New Point(0, pbstripDelta)
+            .ContextMenuStrip = mnuStrip
+        End With
+        AddHandler pbStrip.Paint, AddressOf Strip_Paint
+        AddHandler pbStrip.Click, AddressOf Strip_Click
+        AddHandler pbStrip.MouseWheel, AddressOf Text_MouseWheel
+        Controls.Add(pbStrip)
+
+        LoadStripData()
+        UpdateIvAcFields()
+        GenerateIconFromStrip()
+        Me.ClientSize = New Size(Math.Max(pbStrip.Width, 450), pbStrip.Height + pbstripDelta)
+        Me.Show()
+    End Sub
+
     Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Check if some editing has been done
         bStripToSave = True
@@ -374,6 +430,8 @@ Partial Public Class frmEditStrip
         mnuAddIvAcWaypoint.Visible = False
         mnuIvAcClearToFIX.Visible = False
         mnuIvAcClearToFL.Visible = False
+        ' Texts and symbols added from the menu go where the strip was right-clicked.
+        clickPos = PointToClient(Control.MousePosition)
 
         mgr = thisManager()
 

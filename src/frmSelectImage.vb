@@ -242,6 +242,13 @@ Public Class frmSelectImage
         End Get
     End Property
 
+    Private Sub LabelResize_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' SizeOffset is the cursor's distance from the bottom-right corner, so the corner keeps
+        ' the grab point while sizing.
+        Sizing = True
+        SizeOffset = New Point(Me.Right - Cursor.Position.X, Me.Bottom - Cursor.Position.Y)
+    End Sub
+
     Private Sub LabelResize_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picResizeHandle.MouseMove
         If Sizing Then
             ' While sizing, the pointer is kept at least 250 px right and 100 px below the client

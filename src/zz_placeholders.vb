@@ -56,11 +56,3 @@ Public Class frmSelectOnlineInstance
     Inherits Form
     Public lblPID As New Label
 End Class
-Partial Class frmEditStrip
-    Public Sub ShowStrip(which As myFlightStrip)
-    End Sub
-End Class
-Partial Class frmSelectImage
-    Private Sub LabelResize_MouseDown(sender As Object, e As MouseEventArgs)
-    End Sub
-End Class
