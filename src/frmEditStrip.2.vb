@@ -76,7 +76,7 @@ Partial Public Class frmEditStrip
         ' The strip is edited on its template image, at full size, just below the toolbar.
         pbstripDelta = ToolStrip1.Height
         pbStrip = New PictureBox
-        Using skeleton As Image = Image.FromFile(sSessionPath & IO.Path.DirectorySeparatorChar & "Strips" & IO.Path.DirectorySeparatorChar & which.StripType & "." & sImageFormat)
+        Using skeleton As Image = Image.FromFile(IO.Path.ChangeExtension(which.StripSourcefile, sImageFormat))
             pbStrip.Image = New Bitmap(skeleton)
         End Using
         With pbStrip
@@ -86,6 +86,7 @@ Partial Public Class frmEditStrip
         End With
         AddHandler pbStrip.Paint, AddressOf Strip_Paint
         AddHandler pbStrip.Click, AddressOf Strip_Click
+        AddHandler pbStrip.MouseMove, AddressOf Strip_MouseMove
         AddHandler pbStrip.MouseWheel, AddressOf Text_MouseWheel
         Controls.Add(pbStrip)
 
@@ -357,6 +358,7 @@ Partial Public Class frmEditStrip
             ' are also set from this new label, not from the selected one.
             lbl = New myDragLabel
             lbl.Font = FontDialog1.Font
+            txtEdit.ForeColor = FontDialog1.Color
             UpdateStripFont(lbl)
             lbl = Nothing
             bStripToSave = True

@@ -429,6 +429,15 @@ Partial Public Class frmEditStrip
         sender.Focus()
     End Sub
 
+    Private Sub Strip_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' Texts and symbols lie behind the strip, which draws them; the one under the cursor comes
+        ' to the front, so that it can be clicked, double-clicked or right-clicked.
+        Dim Pos As Point = PointToClient(Control.MousePosition)
+        For Each ctrl As Control In Controls.OfType(Of myDragLabel)().Cast(Of Control)().Concat(Controls.OfType(Of myDragResizePictureBox)())
+            If ctrl.Bounds.Contains(Pos) Then ctrl.BringToFront() : Exit For
+        Next
+    End Sub
+
 #End Region
 
 #Region "Functions, sub for text labels"
