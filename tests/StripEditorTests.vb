@@ -9,10 +9,7 @@ Public Class StripEditorTests
         Dim strips As String = Path.Combine(StripManager.sSessionPath, "Strips")
         Directory.CreateDirectory(strips)
         File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbCrLf)
-        Using template As New Bitmap(500, 90)
-            Graphics.FromImage(template).Clear(Color.White)
-            template.Save(Path.Combine(strips, "ARR.png"), Imaging.ImageFormat.Png)
-        End Using
+        NewImage(strips, "ARR.png", 500, 90, Color.White)
         Dim bay As String = Path.Combine(StripManager.sSessionPath, "TEMP_00.00")
         Directory.CreateDirectory(bay)
         StripManager.stripW = 250 : StripManager.stripH = 45
