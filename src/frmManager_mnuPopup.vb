@@ -500,7 +500,7 @@ Partial Public Class frmManager
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub btnIvAcES_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btnIvAcES_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnIvAcES.MouseClick
 
         ' Only the enable option that matches the current data source family is shown.
         Select Case nManagerDataSource
@@ -539,7 +539,7 @@ Partial Public Class frmManager
     End Sub
 
     Private Sub mnuOnlineHandler(ByVal sender As Object, ByVal e As System.EventArgs) _
-            Handles mnuChkIvAc.Click _
+            Handles mnuChkIvAc.Click, mnuChkES.Click _
                     , mnuIvAcAutoAddOnInOut.Click, mnuIvAcAutoAddOnSelect.Click, mnuIvAcAutoSelect.Click, mnuIvAcAutoShow.Click, mnuAutoRemove.Click
 
         ' Dispatch is on each item's Tag, compared in upper case, so every handled item needs a
