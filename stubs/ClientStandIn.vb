@@ -1,10 +1,11 @@
 ' Stand-in for the IvAc and EuroScope ATC clients, Windows programs that do not run here.
-' Started as "mono IvAc.exe TABLEFILE [PORT]", or as "mono EuroScope.exe ..." (a copy of the same
-' program) so that its process name is that of the client. It holds the traffic table of the text
-' file TABLEFILE, one aircraft a line: Callsign;InOut;Airport;Time;Plane;FlightLevel;Waypoint
-' (InOut "I", "O", else transit), and the selected callsign that its user types on the console
-' ("-" selects none, "?" lists the table). It listens on 127.0.0.1 at PORT, or at a free port that
-' it writes to <temp folder>/<process id>.port, and answers the board's text lines (written in
+' Started beside its build as "./IvAc IvAc.exe TABLEFILE [PORT]" or "./EuroScope IvAc.exe ..."
+' (IvAc and EuroScope are copies of the Mono runtime, so that the process has the client's name).
+' It holds the traffic table of the text file TABLEFILE, one aircraft a line:
+' Callsign;InOut;Airport;Time;Plane;FlightLevel;Waypoint (InOut "I", "O", else transit), and the
+' selected callsign that its user types on the console ("-" selects none, "?" lists the table).
+' It listens on 127.0.0.1 at PORT, or at a free port that it writes to
+' <temp folder>/<process id>.port, and answers the board's text lines (see
 ' src/OnlineClientLink.vb): SELECTED, TRAFFIC, SELECT cs, CLEARFL cs fl, CLEARFIX cs fix,
 ' HELLO name; each reply ends with a line ".". Cleared FL and fix are written to the table file.
 Imports System.Net
@@ -19,7 +20,7 @@ Module ClientStandIn
 
     Sub Main(ByVal args() As String)
         If args.Length < 1 Then
-            Console.WriteLine("Usage: mono IvAc.exe TABLEFILE [PORT]")
+            Console.WriteLine("Usage: ./IvAc IvAc.exe TABLEFILE [PORT]   (or ./EuroScope IvAc.exe ...)")
             Return
         End If
         sTableFile = Path.GetFullPath(args(0))
