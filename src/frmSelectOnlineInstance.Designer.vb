@@ -36,7 +36,7 @@ Partial Class frmSelectOnlineInstance
         Me.lblAdvise.Name = "lblAdvise"
         Me.lblAdvise.Size = New System.Drawing.Size(276, 20)
         Me.lblAdvise.TabIndex = 0
-        Me.lblAdvise.Text = "Several instances are running. Choose one:"
+        Me.lblAdvise.Text = "Choose the instance to follow:"
         '
         'lstInstances
         '

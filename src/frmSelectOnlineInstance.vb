@@ -6,7 +6,7 @@ Public Class frmSelectOnlineInstance
 
     Private Sub frmSelectOnlineInstance_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Text = "Select " & Me.Tag & " Instance"
-        lblAdvise.Text = "Several " & Me.Tag & " instances are running. Choose one:"
+        lblAdvise.Text = "Choose the " & Me.Tag & " instance to follow:"
         For Each p As Process In OnlineClientLink.Instances(Me.Tag)
             Dim sStarted As String = ""
             Try

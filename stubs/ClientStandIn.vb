@@ -31,7 +31,7 @@ Module ClientStandIn
         Dim sPortFile As String = Path.Combine(Path.GetTempPath(), nPid.ToString & ".port")
         File.WriteAllText(sPortFile, nPort.ToString)
         AddHandler Console.CancelKeyPress, Sub() File.Delete(sPortFile)
-        Console.WriteLine(Process.GetCurrentProcess().ProcessName & " stand-in, process " & nPid & ", port " & nPort & ", table " & sTableFile)
+        Console.WriteLine("ATC client stand-in, process " & nPid & ", port " & nPort & ", table " & sTableFile)
 
         Dim tAccept As New Thread(Sub()
                                       Do
