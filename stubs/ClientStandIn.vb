@@ -65,14 +65,16 @@ Module ClientStandIn
         Using oClient
             Dim oStream As NetworkStream = oClient.GetStream()
             Dim oReader As New StreamReader(oStream)
-            Dim oWriter As New StreamWriter(oStream) With {.AutoFlush = True, .NewLine = vbLf}
+            Dim oWriter As New StreamWriter(oStream) With {.NewLine = vbLf}
             Try
                 Dim sLine As String = oReader.ReadLine()
                 While sLine IsNot Nothing
                     For Each sReply As String In Answer(sLine)
                         oWriter.WriteLine(sReply)
                     Next
+                    ' The reply goes out in one piece (small writes would wait on the link's acks).
                     oWriter.WriteLine(".")
+                    oWriter.Flush()
                     sLine = oReader.ReadLine()
                 End While
             Catch ex As IOException
