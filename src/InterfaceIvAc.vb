@@ -2,10 +2,11 @@
 ''' The board's link to the IvAc ATC client: the traffic selected in IvAc, its In/Out table, and
 ''' the selection and clearances sent to it. It talks to a local IvAc instance or, once
 ''' ConnectRemote is called, to a MacroIvAc link to an IvAc on another machine (the text lines
-''' are in OnlineClientLink). The timers call it from the UI thread and the download worker from
-''' its own thread.
+''' are in its base, OnlineClientLink). The timers call it from the UI thread and the download
+''' worker from its own thread.
 ''' </summary>
 Public Class InterfaceIvAc
+    Inherits OnlineClientLink
 
     ''' <summary>
     ''' One row of IvAc's In/Out table. InOut is "I" for inbound, "O" for outbound, else transit.
@@ -25,7 +26,6 @@ Public Class InterfaceIvAc
     ' True when the last RefreshData got IvAc's table.
     Public Available As Boolean
 
-    Private ReadOnly oLink As New OnlineClientLink("IvAc")
     ' Replaced whole by RefreshData, never changed in place, so other threads can read it.
     Private htTraffic As New Hashtable
     Private dTrafficTime As Date
@@ -35,39 +35,25 @@ Public Class InterfaceIvAc
     Private nRemoteTimeout As Integer
     Private nRemoteTableSeconds As Integer
 
-    Private Function Ask(ByVal sCommand As String) As List(Of String)
-        Return oLink.Ask(sCommand, IIf(oLink.Remote, nRemoteTimeout, IvAcDelay))
+    Public Sub New()
+        MyBase.New("IvAc")
+    End Sub
+
+    Private Overloads Function Ask(ByVal sCommand As String) As List(Of String)
+        Return Ask(sCommand, IIf(bRemote, nRemoteTimeout, IvAcDelay))
     End Function
 
     Public ReadOnly Property Running As Boolean
         Get
-            If oLink.Remote Then Return oLink.Connected
-            Return OnlineClientLink.Instances(oLink.ProcessName).Length > 0
+            If bRemote Then Return bConnected
+            Return Instances("IvAc").Length > 0
         End Get
     End Property
 
     Public ReadOnly Property Connected As Boolean
         Get
-            Return oLink.Connected
+            Return bConnected
         End Get
-    End Property
-
-    Public ReadOnly Property MultipleInstances As Boolean
-        Get
-            Return OnlineClientLink.Instances(oLink.ProcessName).Length > 1
-        End Get
-    End Property
-
-    ''' <summary>
-    ''' -1 while not chosen, 0 for the first instance, else the process id of the chosen one.
-    ''' </summary>
-    Public Property SelectedInstance As Integer
-        Get
-            Return oLink.Instance
-        End Get
-        Set(ByVal value As Integer)
-            oLink.Instance = value
-        End Set
     End Property
 
     ''' <summary>
@@ -76,8 +62,8 @@ Public Class InterfaceIvAc
     ''' </summary>
     Public ReadOnly Property SelectedCallsign As String
         Get
-            If oLink.Remote Then Return sRemoteSelected
-            Return oLink.AskLine("SELECTED", IvAcDelay)
+            If bRemote Then Return sRemoteSelected
+            Return AskLine("SELECTED", IvAcDelay)
         End Get
     End Property
 
@@ -159,22 +145,22 @@ Public Class InterfaceIvAc
     ''' UpdateDataFromRemote reads the table every nAutoAddInOut seconds.
     ''' </summary>
     Public Function ConnectRemote(ByVal sServerName As String, ByVal sAddress As String, ByVal nPort As Integer, ByVal nAutoSelect As Integer, ByVal nAutoAddInOut As Integer) As Boolean
-        oLink.Remote = True
+        bRemote = True
         nRemoteTimeout = nAutoSelect
         nRemoteTableSeconds = nAutoAddInOut
-        If Not oLink.Open(sAddress, nPort, nRemoteTimeout) Then Return False
-        oLink.Connected = Not Ask("HELLO " & sServerName) Is Nothing
-        Return oLink.Connected
+        If Not Open(sAddress, nPort, nRemoteTimeout) Then Return False
+        bConnected = Not Ask("HELLO " & sServerName) Is Nothing
+        Return bConnected
     End Function
 
     Public Sub UpdateDataFromRemote()
-        If Not oLink.Connected Then Return
-        sRemoteSelected = oLink.AskLine("SELECTED", nRemoteTimeout)
+        If Not bConnected Then Return
+        sRemoteSelected = AskLine("SELECTED", nRemoteTimeout)
         If Now >= dTrafficTime.AddSeconds(nRemoteTableSeconds) Then RefreshData()
     End Sub
 
     Public Sub DisconnectRemote()
-        oLink.Close()
+        Close()
         sRemoteSelected = ""
     End Sub
 

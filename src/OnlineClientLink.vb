@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net.Sockets
 
 ''' <summary>
-''' The text-line link to an ATC client (IvAc or EuroScope), shared by InterfaceIvAc and
+''' The text-line link to an ATC client (IvAc or EuroScope), the base of InterfaceIvAc and
 ''' InterfaceEuroScope. A local instance is a process with the client's name that writes the port
 ''' it listens on to a file named after its process id ("1234.port") in the temp folder; a remote
 ''' one is reached at an address and port. A command is one line; the reply is any number of
@@ -15,14 +15,13 @@ Imports System.Net.Sockets
 '''   HELLO name        greets a remote link
 ''' The timers and the download worker share one link, so every exchange is locked.
 ''' </summary>
-Friend Class OnlineClientLink
+Public MustInherit Class OnlineClientLink
 
-    Public ProcessName As String
-    ' -1 or 0 (or a process id that is gone) means the first instance.
-    Public Instance As Integer = -1
-    ' Once Remote is set, only the link opened by Open is used, never a local instance.
-    Public Remote As Boolean
-    Public Connected As Boolean
+    Private ReadOnly sProcessName As String
+    Private nInstance As Integer = -1
+    ' Once bRemote is set, only the link opened by Open is used, never a local instance.
+    Protected bRemote As Boolean
+    Protected bConnected As Boolean
 
     Private oClient As TcpClient
     Private oReader As StreamReader
@@ -30,18 +29,37 @@ Friend Class OnlineClientLink
     Private nLocalPort As Integer
     Private ReadOnly oLock As New Object
 
-    Public Sub New(ByVal sProcessName As String)
-        ProcessName = sProcessName
+    Protected Sub New(ByVal sName As String)
+        sProcessName = sName
     End Sub
+
+    Public ReadOnly Property MultipleInstances As Boolean
+        Get
+            Return Instances(sProcessName).Length > 1
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' -1 while not chosen, 0 for the first instance, else the process id of the chosen one (one
+    ''' that is gone also means the first).
+    ''' </summary>
+    Public Property SelectedInstance As Integer
+        Get
+            Return nInstance
+        End Get
+        Set(ByVal value As Integer)
+            nInstance = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' The running instances of a client, lowest process id first.
     ''' </summary>
-    Public Shared Function Instances(ByVal sProcessName As String) As Process()
-        Return Process.GetProcessesByName(sProcessName).OrderBy(Function(p) p.Id).ToArray()
+    Friend Shared Function Instances(ByVal sName As String) As Process()
+        Return Process.GetProcessesByName(sName).OrderBy(Function(p) p.Id).ToArray()
     End Function
 
-    Public Shared Function PortFile(ByVal nPid As Integer) As String
+    Private Shared Function PortFile(ByVal nPid As Integer) As String
         Return Path.Combine(Path.GetTempPath(), nPid.ToString & ".port")
     End Function
 
@@ -49,15 +67,15 @@ Friend Class OnlineClientLink
     ''' The port that the chosen local instance listens on; 0 when none runs or tells its port.
     ''' </summary>
     Private Function LocalPort() As Integer
-        Dim pList() As Process = Instances(ProcessName)
+        Dim pList() As Process = Instances(sProcessName)
         If pList.Length = 0 Then Return 0
         Dim nPid As Integer = pList(0).Id
-        If pList.Any(Function(p) p.Id = Instance) Then nPid = Instance
+        If pList.Any(Function(p) p.Id = nInstance) Then nPid = nInstance
         If Not File.Exists(PortFile(nPid)) Then Return 0
         Return CInt(Val(File.ReadAllText(PortFile(nPid))))
     End Function
 
-    Public Function Open(ByVal sAddress As String, ByVal nPort As Integer, ByVal nTimeout As Integer) As Boolean
+    Protected Function Open(ByVal sAddress As String, ByVal nPort As Integer, ByVal nTimeout As Integer) As Boolean
         SyncLock oLock
             Close()
             Try
@@ -74,12 +92,12 @@ Friend Class OnlineClientLink
         End SyncLock
     End Function
 
-    Public Sub Close()
+    Protected Sub Close()
         SyncLock oLock
             If Not oClient Is Nothing Then oClient.Close()
             oClient = Nothing
             nLocalPort = 0
-            Connected = False
+            bConnected = False
         End SyncLock
     End Sub
 
@@ -87,9 +105,9 @@ Friend Class OnlineClientLink
     ''' Sends one command and returns the reply lines, or Nothing when the client does not answer
     ''' within nTimeout milliseconds. A failed exchange closes the link.
     ''' </summary>
-    Public Function Ask(ByVal sCommand As String, ByVal nTimeout As Integer) As List(Of String)
+    Protected Function Ask(ByVal sCommand As String, ByVal nTimeout As Integer) As List(Of String)
         SyncLock oLock
-            If Not Remote Then
+            If Not bRemote Then
                 Dim nPort As Integer = LocalPort()
                 If nPort <> nLocalPort Then
                     If nPort = 0 OrElse Not Open("127.0.0.1", nPort, nTimeout) Then Close() : Return Nothing
@@ -118,7 +136,7 @@ Friend Class OnlineClientLink
     ''' <summary>
     ''' The first line of the reply, "" when there is none.
     ''' </summary>
-    Public Function AskLine(ByVal sCommand As String, ByVal nTimeout As Integer) As String
+    Protected Function AskLine(ByVal sCommand As String, ByVal nTimeout As Integer) As String
         Dim lReply As List(Of String) = Ask(sCommand, nTimeout)
         If lReply Is Nothing OrElse lReply.Count = 0 Then Return ""
         Return lReply(0)
