@@ -10,27 +10,6 @@ Module StripManager
     Public Declare Auto Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Integer
 
 
-    Private Const SWP_NOSIZE As Integer = &H1
-    Private Const SWP_NOMOVE As Integer = &H2
-
-
-    ''' <summary>
-    ''' Special hWndInsertAfter values that SetWindowPos accepts for placing a window above or out
-    ''' of the topmost band.
-    ''' </summary>
-    Private ReadOnly HWND_TOPMOST As New IntPtr(-1)
-
-    Private ReadOnly HWND_NOTOPMOST As New IntPtr(-2)
-
-    Private Declare Auto Function SetWindowPos Lib "user32.dll" ( _
-            ByVal hWnd As IntPtr, _
-            ByVal hWndInsertAfter As IntPtr, _
-            ByVal X As Int32, _
-            ByVal Y As Int32, _
-            ByVal cx As Int32, _
-            ByVal cy As Int32, _
-            ByVal uFlags As Int32) As Boolean
-
     Public sApplicationName As String
     Public StdW As Integer
     'Standard widh
@@ -212,6 +191,23 @@ Module StripManager
         myFolder = New DirectoryInfo(FolderPath)
         Return myFolder.Exists
     End Function
+    ''' <summary>
+    ''' Names are kept upper-cased (strip types, sets, symbols), so a path built from them is
+    ''' matched to the file or folder on disk without regard to case. A path that exists, or has no
+    ''' match, comes back as given.
+    ''' </summary>
+    Function NameOnDisk(ByVal sPath As String) As String
+        If File.Exists(sPath) Or Directory.Exists(sPath) Then Return sPath
+        Dim sParent As String = Path.GetDirectoryName(sPath)
+        If String.IsNullOrEmpty(sParent) Then Return sPath
+        sParent = NameOnDisk(sParent)
+        If Directory.Exists(sParent) Then
+            For Each sEntry As String In Directory.GetFileSystemEntries(sParent)
+                If String.Equals(Path.GetFileName(sEntry), Path.GetFileName(sPath), StringComparison.OrdinalIgnoreCase) Then Return sEntry
+            Next
+        End If
+        Return Path.Combine(sParent, Path.GetFileName(sPath))
+    End Function
     Private Sub Check1stTimeRun()
         Dim zipfilemain As String
         Dim zipfiledestination As String
@@ -352,7 +348,7 @@ Module StripManager
         Dim ini As Org.Mentalis.Files.IniReader
 
         ini = New Org.Mentalis.Files.IniReader(app_name)
-        ini.Write("Geometry", "WindowState", CInt(frm.WindowState))
+        ini.Write("Geometry." & frm_name, "WindowState", CInt(frm.WindowState))
         ' When maximized or minimized, RestoreBounds is saved so the normal size comes back on
         ' restore.
         If frm.WindowState = FormWindowState.Normal Then
@@ -387,7 +383,7 @@ Module StripManager
             ini.ReadInteger("Geometry." & frm_name, "Top", frm.RestoreBounds.Top))
         End If
         ' Restore the window state.
-        frm.WindowState = CType(ini.ReadInteger("Geometry" & frm_name, "WindowState", CInt(frm.WindowState)), FormWindowState)
+        frm.WindowState = CType(ini.ReadInteger("Geometry." & frm_name, "WindowState", CInt(frm.WindowState)), FormWindowState)
     End Sub
 
 
@@ -519,15 +515,9 @@ Module StripManager
 
 
     Public Sub MakeTopMost(ByVal xHandle As IntPtr, ByVal TopMost As Boolean)
-        If TopMost Then
-            ' NOSIZE and NOMOVE make SetWindowPos ignore the zero position and size, so only the
-            ' z-order changes.
-            SetWindowPos(xHandle, HWND_TOPMOST, _
-                0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
-        Else
-            SetWindowPos(xHandle, HWND_NOTOPMOST, _
-                0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE)
-        End If
+        ' The form's own TopMost places it above or out of the topmost band; only the z-order
+        ' changes.
+        CType(Control.FromHandle(xHandle), Form).TopMost = TopMost
     End Sub
 
     Public Sub SetStripSize(ByVal sStripsSourcePath As String, ByVal nPercent As Integer)

@@ -293,7 +293,7 @@ Partial Public Class frmLayoutTemplate
                 Else
                     ' The strip size is derived from the chosen format and the percent setting
                     ' before moving on.
-                    SetStripSize(sStripTemplateFolder & Path.DirectorySeparatorChar & cboStrips.Text, nrPercent.Value)
+                    SetStripSize(NameOnDisk(sStripTemplateFolder & Path.DirectorySeparatorChar & cboStrips.Text), nrPercent.Value)
                 End If
 
                 lblLayoutError.Visible = IIf(Not lblLayoutError.Text = "", True, False)

@@ -441,7 +441,7 @@ Partial Public Class frmLayoutTemplate
 
         ' Strip formats are the image files in the template subfolder named by cboStrips. GetFiles
         ' throws if that folder does not exist.
-        Dim fmt() As String = IO.Directory.GetFiles(sStripTemplateFolder & IO.Path.DirectorySeparatorChar & cboStrips.Text, "*." & sImageFormat)
+        Dim fmt() As String = IO.Directory.GetFiles(NameOnDisk(sStripTemplateFolder & IO.Path.DirectorySeparatorChar & cboStrips.Text), "*." & sImageFormat)
 
         Dim nListSTRIPS As New ArrayList
         nListSTRIPS.Add(New cboItems("<select Strips Format>", "-1"))

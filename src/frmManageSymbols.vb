@@ -17,8 +17,8 @@ Partial Public Class frmManageSymbols
     ''' </summary>
     Private IL As New ImageList
     ''' <summary>
-    ''' Holds "" for the root group, otherwise the checked group button's text, which is the
-    ''' upper-cased folder name. Paths are built as sImgFolder &amp; separator &amp; sCurrentFolder.
+    ''' Holds "" for the root group, otherwise the checked group's folder name as on disk (the
+    ''' button shows it upper-cased). Paths are built as sImgFolder &amp; separator &amp; sCurrentFolder.
     ''' </summary>
     Private sCurrentFolder As String = ""
 
@@ -278,8 +278,8 @@ Partial Public Class frmManageSymbols
     End Sub
 
     ''' <summary>
-    ''' Sender must be one of the group RadioButtons. Its Tag is the folder to list, and its Text
-    ''' becomes sCurrentFolder for building save, delete and info paths.
+    ''' Sender must be one of the group RadioButtons. Its Tag is the folder to list, and its folder
+    ''' name becomes sCurrentFolder for building save, delete and info paths.
     ''' </summary>
     Private Sub LoadFolderImages(ByVal sender As System.Object, ByVal e As System.EventArgs)
         lblInfo.Text = "Select a Symbol for Info or add new Symbol"
@@ -292,7 +292,7 @@ Partial Public Class frmManageSymbols
                 ' We are using root folder; no need to append folder name (btn.text)
                 sCurrentFolder = ""
             Else
-                sCurrentFolder = btn.Text
+                sCurrentFolder = IO.Path.GetFileName(btn.Tag)
             End If
             LoadImages(sPath)
         End With
@@ -451,10 +451,10 @@ Partial Public Class frmManageSymbols
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         ' A symbol is selected in ListView1; load and show symbol info
         If ListView1.SelectedIndices.Count > 0 Then
-            ' The label text doubles as the file name for the size lookup. The dimensions are
-            ' appended only after the path is built.
+            ' The item text is the file name for the size lookup; the label shows it upper-cased.
+            ' The dimensions are appended only after the path is built.
             lblInfo.Text = ListView1.SelectedItems(0).Text.ToUpper
-            Dim sImgSelName As String = StripManager.sImgFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & sCurrentFolder & IO.Path.DirectorySeparatorChar & lblInfo.Text & "." & StripManager.sImageFormat
+            Dim sImgSelName As String = StripManager.sImgFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & sCurrentFolder & IO.Path.DirectorySeparatorChar & ListView1.SelectedItems(0).Text & "." & StripManager.sImageFormat
 
             If IO.File.Exists(sImgSelName) Then
                 ' Using releases the file as soon as the size is read.

@@ -89,7 +89,7 @@ Partial Public Class frmManager
 
         Else
             ' Bitmap drag data is accepted only while dragInitiator is set.
-            If e.Data.GetData(GetType(System.Drawing.Bitmap)) IsNot Nothing And Not dragInitiator Is Nothing Then
+            If e.Data.GetData(DataFormats.Bitmap) IsNot Nothing And Not dragInitiator Is Nothing Then
                 e.Effect = DragDropEffects.All
                 thislblBottom.Text = "Release here to drop at last position"
                 thislblBottom.BorderStyle = BorderStyle.FixedSingle

@@ -138,19 +138,26 @@ Partial Public Class frmManager
 
                 ' DoDragDrop blocks until the drop ends; clearing MouseIsDown afterwards stops the
                 ' next move from starting another drag.
-                Dim stripEffect As DragDropEffects = sender.DoDragDrop(sender.Image, DragDropEffects.Move)
+                Dim stripEffect As DragDropEffects = sender.DoDragDrop(StripDragData(sender), DragDropEffects.Move)
             Else
                 Dim pLogSquawk As myFlightStrip = CType(pbar, myFlightStrip)
                 Me.dragInitiator = pLogSquawk
                 If sender.Image Is Nothing Then Exit Sub
                 DrawPictureCursor(sender)
 
-                Dim logEffect As DragDropEffects = sender.DoDragDrop(sender.Image, DragDropEffects.Move)
+                Dim logEffect As DragDropEffects = sender.DoDragDrop(StripDragData(sender), DragDropEffects.Move)
             End If
         End If
 
         MouseIsDown = False
     End Sub
+    ''' <summary>
+    ''' A strip drag carries the strip image under DataFormats.Bitmap, the format the drop targets
+    ''' read.
+    ''' </summary>
+    Friend Function StripDragData(ByVal strip As myFlightStrip) As DataObject
+        Return New DataObject(DataFormats.Bitmap, strip.Image)
+    End Function
     ''' <summary>
     ''' Registers the callsign in ayAllStrips, which RequestCallsign uses to reject duplicates.
     ''' </summary>
@@ -195,11 +202,11 @@ Partial Public Class frmManager
         If sSourceTemplate <> "" Then
             stmp = sSourceTemplate
             myStrip.StripType = stmp.ToUpper
-            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini"
+            myStrip.StripSourcefile = NameOnDisk(sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini")
         Else
             stmp = GetStripType(myStrip.INIfile)
             myStrip.StripType = stmp.ToUpper
-            myStrip.StripSourcefile = sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini"
+            myStrip.StripSourcefile = NameOnDisk(sStripsSourcePath & System.IO.Path.DirectorySeparatorChar & stmp & ".ini")
         End If
 
         ToolTipStrips.SetToolTip(myStrip, myStrip.CallSign & "  (" & stmp & ")")
@@ -452,6 +459,8 @@ Partial Public Class frmManager
     Private Function GetCursorImage(baseCursor As Cursor) As Bitmap
         ' Get the cursor image as a bitmap.
         Dim cur_size As Size = baseCursor.Size
+        ' A cursor without an image (size 0, as under Mono without a cursor theme) gives a blank one.
+        If cur_size.IsEmpty Then Return New Bitmap(1, 1)
         Dim cur_image As New Bitmap(cur_size.Width, cur_size.Height)
         Dim g As Graphics = Graphics.FromImage(cur_image)
         baseCursor.Draw(g, New Rectangle(0, 0, cur_size.Width, cur_size.Height))

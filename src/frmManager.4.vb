@@ -453,12 +453,12 @@ Partial Public Class frmManager
     End Function
 
     ''' <summary>
-    ''' The strip type is the first line of the bay's &lt;source&gt;.ini with '#' removed,
+    ''' The strip type is the first line of the bay's &lt;source&gt;.INI (as myFlightStrip names it) with '#' removed,
     ''' upper-cased.
     ''' </summary>
     Private Function GetThisStripType(ByVal sSource, ByVal sBay) As String
 
-        Dim sDataFile As String = sSessionPath + Path.DirectorySeparatorChar + "TEMP_" + sBay + System.IO.Path.DirectorySeparatorChar + sSource + ".ini"
+        Dim sDataFile As String = sSessionPath + Path.DirectorySeparatorChar + "TEMP_" + sBay + System.IO.Path.DirectorySeparatorChar + sSource + ".INI"
 
         Dim sFile As String = File.ReadAllText(sDataFile)
         Dim sArray() As String = sFile.Split(Environment.NewLine)

@@ -162,7 +162,7 @@ Partial Public Class frmManager
         ' Cancel or an empty selection leaves the strip unchanged.
         If dr <> DialogResult.OK Or sImg = "" Then Exit Sub
 
-        fstrip.StripSourcefile = sStripsSourcePath & Path.DirectorySeparatorChar & sImg & ".INI"
+        fstrip.StripSourcefile = NameOnDisk(sStripsSourcePath & Path.DirectorySeparatorChar & sImg & ".ini")
         fstrip.StripType = sImg
         ' The chosen template overwrites the strip's own INI before the image is regenerated from
         ' it.

@@ -95,8 +95,8 @@ Public Class frmSelectImage
 
     End Sub
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
-        ' The result is relative to the folder in Me.Tag. For example, root gives "CLOUD.PNG", and
-        ' the subfolder "Wx" gives "WX\CLOUD.PNG".
+        ' The result is relative to the folder in Me.Tag. For example, root gives "Cloud.png", and
+        ' the subfolder "Wx" gives "Wx\Cloud.png".
         _WhichImage = sCurrentFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & ListView1.FocusedItem.Tag
     End Sub
 
@@ -156,8 +156,8 @@ Public Class frmSelectImage
                 With rb
                     .Name = "btn_" & sDir.ToUpper
                     .AutoSize = True
-                    ' The upper-cased folder name becomes sCurrentFolder and the prefix of the
-                    ' returned path.
+                    ' The folder name in Tag becomes sCurrentFolder and the prefix of the returned
+                    ' path; the button shows it upper-cased.
                     .Text = IO.Path.GetFileName(sDir.ToUpper)
                     .Tag = sDir
                     .BackColor = Color.DarkBlue
@@ -180,7 +180,7 @@ Public Class frmSelectImage
             If rb.Name = "btnRoot" Then
                 sCurrentFolder = ""
             Else
-                sCurrentFolder = rb.Text
+                sCurrentFolder = IO.Path.GetFileName(sFolder)
             End If
             LoadImages(sFolder)
         End With
@@ -217,9 +217,9 @@ Public Class frmSelectImage
                 If Not IsNothing(bmp) Then
                     IL.Images.Add(bmp)
                     lvItem = ListView1.Items.Add(System.IO.Path.GetFileNameWithoutExtension(ImageFile), IL.Images.Count - 1)
-                    ' Tag holds the upper-cased name with extension, while the shown text has no
+                    ' Tag holds the name with extension as on disk, while the shown text has no
                     ' extension.
-                    lvItem.Tag = System.IO.Path.GetFileName(ImageFile).ToUpper
+                    lvItem.Tag = System.IO.Path.GetFileName(ImageFile)
                 End If
             Next
         End Sub

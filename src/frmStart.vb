@@ -280,11 +280,12 @@ Public Class frmStart
         lblInfoOp.Text = "Confirm Exit Application ?"
     End Sub
     ''' <summary>
-    ''' Closing this form ends the whole application, after the exit is logged.
+    ''' Closing this form ends the whole application, after the exit is logged. A close raised by
+    ''' Application.Exit itself does not call it again.
     ''' </summary>
     Private Sub main_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Logfile("99 Application Exit")
-        Application.Exit()
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
@@ -410,7 +411,7 @@ Public Class frmStart
             Dim LayoutStripTemplate As String = iFile.ReadString("Settings", "Strips", "")
             iFile = Nothing
 
-            Dim TemplateStripsFolder As String = sStripTemplateFolder + System.IO.Path.DirectorySeparatorChar + LayoutStripTemplate
+            Dim TemplateStripsFolder As String = NameOnDisk(sStripTemplateFolder + System.IO.Path.DirectorySeparatorChar + LayoutStripTemplate)
             Dim CurrentSessionStripsFolder As String = sSessionsFolder & System.IO.Path.DirectorySeparatorChar & gsSessionName & System.IO.Path.DirectorySeparatorChar & "Strips"
             If Directory.Exists(TemplateStripsFolder) Then
                 Try
@@ -676,14 +677,14 @@ Public Class frmStart
         sMainFunction = "Settings"
         Dim frmGeneral As New frmGeneralSettings
         frmGeneral.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
 
     Private Sub btnManagerTemplates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnManagerTemplates.Click
         sMainFunction = "Settings"
         Dim frmLayout As New frmLayoutTemplate
         frmLayout.Show()
-        Me.Dispose(False)
+        Me.Dispose()
     End Sub
     ''' <summary>
     ''' Shown modally, so this form stays open and continues after the dialog closes.

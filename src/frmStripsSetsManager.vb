@@ -144,11 +144,11 @@ Public Class frmStripsSetsManager
 
                 mnuCloneStrip.Visible = True
 
-                mnuCloneStrip.Tag = info.Item.Text
+                mnuCloneStrip.Tag = Path.GetFileNameWithoutExtension(info.Item.Tag)
                 mnuCloneStrip.Text = "Clone Strip (" & info.Item.Text.ToUpper & ")"
 
                 mnuRemoveSymbol.Text = "Remove Strip (" & info.Item.Text.ToUpper & ")"
-                mnuRemoveSymbol.Tag = info.Item.Text
+                mnuRemoveSymbol.Tag = Path.GetFileNameWithoutExtension(info.Item.Tag)
 
                 mnuPopup.Show(ListView1, e.Location)
             End If
@@ -161,8 +161,8 @@ Public Class frmStripsSetsManager
 
             ' Set folder, then strip name and extension. With folder C:\T, set IFR, strip A1 and
             ' sImageFormat "png", this gives C:\T\IFR\A1.png; with no current set, C:\T\A1.png.
-            ' Relies on case-insensitive file names, since lblInfo holds the upper-cased name.
-            Dim imagefile As String = sStripTemplateFolder & IIf(sCurrentFolder = "", "", Path.DirectorySeparatorChar) & sCurrentFolder & Path.DirectorySeparatorChar & lblInfo.Text & "." & sImageFormat
+            ' The item's Tag holds the file name as on disk, while lblInfo holds it upper-cased.
+            Dim imagefile As String = sStripTemplateFolder & IIf(sCurrentFolder = "", "", Path.DirectorySeparatorChar) & sCurrentFolder & Path.DirectorySeparatorChar & ListView1.SelectedItems(0).Tag
 
             If File.Exists(imagefile) Then
                 ' Using releases the file lock as soon as the size has been read.
@@ -352,9 +352,9 @@ Public Class frmStripsSetsManager
             If .Name = "btnRoot" Then
                 sCurrentFolder = ""
             Else
-                ' The button text is the upper-cased folder name, so paths built from it differ in
-                ' case from the Tag path but resolve to the same folder.
-                sCurrentFolder = CType(sender, RadioButton).Text
+                ' The button text is the upper-cased folder name; paths are built from the folder
+                ' name in the Tag path, as on disk.
+                sCurrentFolder = Path.GetFileName(sFolderName)
             End If
 
             LoadImages(sFolderName)
@@ -466,10 +466,10 @@ Public Class frmStripsSetsManager
                 IL.Images.Add(Immagine)
 
                 ' Item text is the upper-cased base name and the image index is the image just
-                ' added. Tag is the upper-cased file name with extension, which the setup form
+                ' added. Tag is the file name with extension as on disk, which the setup form
                 ' receives.
                 LVItem = ListView1.Items.Add(Path.GetFileNameWithoutExtension(sfile).ToUpper, IL.Images.Count - 1)
-                LVItem.Tag = Path.GetFileName(sfile).ToUpper
+                LVItem.Tag = Path.GetFileName(sfile)
 
                 LVItem.ToolTipText = "Double Click to Edit Strip Attributes " & vbCrLf & "Right Click to display " & LVItem.Text.ToUpper & " other functions"
             End If
