@@ -162,6 +162,9 @@ Partial Public Class frmManager
 
     Private Sub lblBottom_DragLeave(sender As Object, e As System.EventArgs)
         Dim thismyLabel As Label = sender
+        ' Under Mono a changed BorderStyle re-creates the label's window, which raises DragLeave
+        ' while the pointer is still over the label; the drag has not left it then.
+        If Environment.OSVersion.Platform = PlatformID.Unix AndAlso thismyLabel.ClientRectangle.Contains(thismyLabel.PointToClient(MousePosition)) Then Exit Sub
 
         MyBase.OnDragLeave(e)
 
@@ -298,6 +301,8 @@ Partial Public Class frmManager
 
     Private Sub SetCursorFeedback(
     ByVal sender As Object, ByVal e As System.Windows.Forms.GiveFeedbackEventArgs)
+        ' Without custom cursors (see DrawPictureCursor) the default ones stay.
+        If moveCursor Is Nothing Then Exit Sub
         ' Use custom cursors for the drag effect.
         e.UseDefaultCursors = False
 
@@ -317,6 +322,9 @@ Partial Public Class frmManager
 
 
     Private Sub DrawPictureCursor(sender As Object)
+        ' A cursor is made from a Windows icon handle (GetHicon). Mono takes that handle for an X
+        ' cursor, which the X server rejects during the drag, so there no cursor is made.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Exit Sub
         Dim contador As Double = 1
         ' contador is a scale factor, and 1 keeps the cursor image at full strip size.
         Dim width As Integer = sender.Size.Width * contador

@@ -459,8 +459,6 @@ Partial Public Class frmManager
     Private Function GetCursorImage(baseCursor As Cursor) As Bitmap
         ' Get the cursor image as a bitmap.
         Dim cur_size As Size = baseCursor.Size
-        ' A cursor without an image (size 0, as under Mono without a cursor theme) gives a blank one.
-        If cur_size.IsEmpty Then Return New Bitmap(1, 1)
         Dim cur_image As New Bitmap(cur_size.Width, cur_size.Height)
         Dim g As Graphics = Graphics.FromImage(cur_image)
         baseCursor.Draw(g, New Rectangle(0, 0, cur_size.Width, cur_size.Height))

@@ -332,7 +332,7 @@ Public Class frmStart
 
     Private Sub btnUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdates.Click
         pnlCredits.Visible = False
-        Process.Start("http://flightstrips.example")
+        Process.Start("Explorer.exe", "http://flightstrips.example")
     End Sub
 
     Private Sub btnThankYou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnThankYou.Click

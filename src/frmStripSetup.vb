@@ -456,13 +456,13 @@ Public Class frmStripSetup
     End Sub
 
     ''' <summary>
-    ''' The temp image opens in the program registered for its file type, and the call returns at
-    ''' once. Edits made there are seen only by the write-time check in btnCancel_Click, and
+    ''' The temp image opens, through Explorer, in the program registered for its file type, and
+    ''' the call returns at once. Edits made there are seen only by the write-time check in btnCancel_Click, and
     ''' btnOK_Click copies the temp file back in any case.
     ''' </summary>
     Private Sub RunImgProgram()
         Dim nP As New Process
-        Dim nP2 As New ProcessStartInfo(sTempFile)
+        Dim nP2 As New ProcessStartInfo("Explorer.exe", """" & sTempFile & """")
         nP2.UseShellExecute = True
         nP2.WindowStyle = ProcessWindowStyle.Normal
         nP.StartInfo = nP2
