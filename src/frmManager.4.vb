@@ -453,8 +453,8 @@ Partial Public Class frmManager
     End Function
 
     ''' <summary>
-    ''' The strip type is the first line of the bay's &lt;source&gt;.INI (as myFlightStrip names it) with '#' removed,
-    ''' upper-cased.
+    ''' The strip type is the first line of the bay's &lt;source&gt;.INI (the name myFlightStrip
+    ''' gives it) with '#' removed, upper-cased.
     ''' </summary>
     Private Function GetThisStripType(ByVal sSource, ByVal sBay) As String
 
