@@ -18,7 +18,8 @@ Partial Public Class frmManageSymbols
     Private IL As New ImageList
     ''' <summary>
     ''' Holds "" for the root group, otherwise the checked group's folder name as on disk (the
-    ''' button shows it upper-cased). Paths are built as sImgFolder &amp; separator &amp; sCurrentFolder.
+    ''' button shows it upper-cased). Paths are built as sImgFolder &amp; separator &amp;
+    ''' sCurrentFolder.
     ''' </summary>
     Private sCurrentFolder As String = ""
 

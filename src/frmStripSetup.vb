@@ -457,8 +457,8 @@ Public Class frmStripSetup
 
     ''' <summary>
     ''' The temp image opens, through Explorer, in the program registered for its file type, and
-    ''' the call returns at once. Edits made there are seen only by the write-time check in btnCancel_Click, and
-    ''' btnOK_Click copies the temp file back in any case.
+    ''' the call returns at once. Edits made there are seen only by the write-time check in
+    ''' btnCancel_Click, and btnOK_Click copies the temp file back in any case.
     ''' </summary>
     Private Sub RunImgProgram()
         Dim nP As New Process
