@@ -79,7 +79,7 @@ Partial Public Class frmEditStrip
     Public Sub GenerateStripImageFromDatafile(ByRef CurrentStrip As myFlightStrip)
         Dim StripType As String = CurrentStrip.StripType
         Dim DatFile As String = CurrentStrip.DATfile
-        Dim SkeletonFile As String = sSessionPath & IO.Path.DirectorySeparatorChar & "Strips" & IO.Path.DirectorySeparatorChar & StripType & "." & sImageFormat
+        Dim SkeletonFile As String = NameOnDisk(sSessionPath & IO.Path.DirectorySeparatorChar & "Strips" & IO.Path.DirectorySeparatorChar & StripType & "." & sImageFormat)
         ' Without the template nothing is written, and IMGfile keeps whatever it held.
         If FileExists(SkeletonFile) = False Then
             ' just in case when the form is loaded while the skeleton still was not completely read
