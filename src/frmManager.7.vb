@@ -519,7 +519,10 @@ Partial Public Class frmManager
         If totalBytesl = 0 Then totalBytesl = 1
 
         Dim percentage As Double = CType(bytesReceivedl, Double) / CType(totalBytesl, Double) * 100
-        sDownloadedContent = Math.Truncate(percentage).ToString()
+        ' Progress and completion come on separate pool threads. A late progress event must not
+        ' overwrite "COMPLETED", or the worker would wait for ever.
+        Dim sLast As String = sDownloadedContent
+        If sLast <> "COMPLETED" Then Threading.Interlocked.CompareExchange(sDownloadedContent, Math.Truncate(percentage).ToString(), sLast)
     End Sub
 
     Public Sub WhazzupStringDownloaded(ByVal sender As Object, ByVal e As DownloadStringCompletedEventArgs)

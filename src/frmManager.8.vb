@@ -23,12 +23,13 @@ Partial Public Class frmManager
                     ' makes this cast throw.
                     Dim mfs As myFlightStrip = CType(myHolder.Controls.Item(n), myFlightStrip)
                     Dim net_pilot As OnlineNetworkInterface.PilotType = Nothing
-                    ' With no pilots loaded, net_pilot stays Nothing, so every strip is marked for
-                    ' removal.
+                    ' A pilot not in the data (or no pilots loaded) leaves net_pilot.callsign
+                    ' Nothing, so the strip is marked for removal, once: marking it again on each
+                    ' pass would keep moving its removal time on.
                     If StripManager.CurrentOnlineNetwork.PilotsCount > 0 Then
                         net_pilot = StripManager.CurrentOnlineNetwork.Pilot(mfs.CallSign)
                     End If
-                    If IsNothing(net_pilot) Then
+                    If IsNothing(net_pilot.callsign) AndAlso mfs.RemoveTime = Nothing Then
                         ' With nrAutoRemove = 60, a strip marked at 12:00:00 goes on the first
                         ' auto-remove tick after 12:01:00, up to 10 seconds later.
                         mfs.RemoveTime = DateAdd(DateInterval.Second, nrAutoRemove, Now)
