@@ -77,7 +77,8 @@ Module StripManager
     Public iniConfig As Org.Mentalis.Files.IniReader
     Public FontConverter As TypeConverter
 
-    Public sRatings As String
+    ' Set only for the IVAO and VATSIM sources; the other file source parses with none.
+    Public sRatings As String = ""
 
 
     Public Processing As Boolean
