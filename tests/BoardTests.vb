@@ -1,0 +1,273 @@
+Imports System.Reflection
+
+Public Class BoardTests
+
+    ''' <summary>
+    ''' A layout TOWER on the strip set TWR (DEP, whose data row shows the callsign, and ARR):
+    ''' holder 0 with the bays DELIVERY and CLEARED, holder 1 with RUNWAY; a board background and a
+    ''' bay background in the template's folder. A new session is started on it from the start
+    ''' window, which opens the board.
+    ''' </summary>
+    Private Shared Function OpenBoard() As frmManager
+        StartInTempAppData()
+        Dim strips As String = Path.Combine(StripManager.sStripTemplateFolder, "TWR")
+        Directory.CreateDirectory(strips)
+        NewImage(strips, "DEP.png", 400, 60, Color.LightYellow)
+        NewImage(strips, "ARR.png", 400, 60, Color.LightPink)
+        File.WriteAllText(Path.Combine(strips, "DEP.ini"), "#DEP" & vbLf & "DATA|(10,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|%CSIGN%" & vbLf)
+        File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbLf)
+        File.WriteAllText(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER.ini"), String.Join(vbLf,
+            "[Settings]", "Name=TOWER", "Holders=2", "Strips=TWR", "OnlineDataSource=1",
+            "[Holder.0]", "BAYxHolder=2", "BayLabel.0=DELIVERY", "BayLabel.1=CLEARED", "[Holder.1]", "BayLabel.0=RUNWAY"))
+        Dim pictures As String = Directory.CreateDirectory(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER")).FullName
+        NewImage(pictures, "background.png", 50, 50, Color.SkyBlue)
+        NewImage(pictures, "bay.png", 50, 50, Color.LightGreen)
+        StripManager.sMainFunction = "Settings"
+        Dim start As New frmStart
+        start.Show()
+        Click(start, "btnNew_Click")
+        Click(start, "btnStartNew_Click")
+        Return Application.OpenForms.OfType(Of frmManager)().Single()
+    End Function
+
+    Private Shared Function Bay(board As frmManager, tag As String) As myStripHolder
+        Return board.Controls.OfType(Of myStripHolder)().Single(Function(b) b.Tag = tag)
+    End Function
+
+    Private Shared Function CallSigns(bay As myStripHolder) As String()
+        Return bay.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.CallSign).ToArray()
+    End Function
+
+    Private Shared Function Strip(board As frmManager, callsign As String) As myFlightStrip
+        Return board.Controls.OfType(Of myStripHolder)().SelectMany(Function(b) b.Controls.OfType(Of myFlightStrip)()).Single(Function(s) s.CallSign = callsign)
+    End Function
+
+    ''' <summary>
+    ''' A right click on a bay or a strip (WM_CONTEXTMENU) opens the board's popup menu; the item
+    ''' is then chosen.
+    ''' </summary>
+    Private Shared Sub Choose(board As frmManager, target As Control, item As ToolStripMenuItem)
+        Dim p As Point = target.PointToScreen(New Point(5, 5))
+        Dim m As Message = Message.Create(target.Handle, &H7B, target.Handle, New IntPtr(p.Y << 16 Or p.X))
+        GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {m})
+        board.mnuPopup.Close()
+        item.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The strips of a bay in the order the board saved in the session's Sequence.ini.
+    ''' </summary>
+    Private Shared Function SavedOrder(tag As String) As String()
+        Dim ini As New Org.Mentalis.Files.IniReader(Path.Combine(StripManager.sSessionPath, "Sequence.ini"))
+        Return Enumerable.Range(0, 100).Select(Function(i) ini.ReadString("Order." & tag, i.ToString(), "")).TakeWhile(Function(c) c <> "").ToArray()
+    End Function
+
+    Private Shared Function LastLogLine(board As frmManager) As String
+        Return board.lvwLines.Items(board.lvwLines.Items.Count - 1).Text.Substring(10).Trim()
+    End Function
+
+    ''' <summary>
+    ''' Answers, in turn, each showing of the callsign dialog (frmRequestCallsign): "CALLSIGN|TYPE"
+    ''' types the callsign (none when empty), picks the strip type when given and clicks OK.
+    ''' </summary>
+    Private Shared Sub AnswerCallsigns(ParamArray answers() As String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim watched As New HashSet(Of Form)
+        Dim answered As Boolean
+        Dim ticker As New Timer With {.Interval = 50}
+        AddHandler ticker.Tick,
+            Sub()
+                Dim dialog As frmRequestCallsign = Application.OpenForms.OfType(Of frmRequestCallsign)().FirstOrDefault(Function(f) f.Visible)
+                If dialog Is Nothing OrElse answered Then Exit Sub
+                ' The same dialog is shown again after a refused callsign.
+                If watched.Add(dialog) Then AddHandler dialog.VisibleChanged, Sub() If Not dialog.Visible Then answered = False
+                answered = True
+                Dim answer() As String = pending.Dequeue().Split("|"c)
+                If pending.Count = 0 Then ticker.Dispose()
+                If answer(0) <> "" Then dialog.txtName.Text = answer(0)
+                If answer.Length > 1 Then dialog.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = answer(1)).Selected = True
+                dialog.btnOK.PerformClick()
+            End Sub
+        ticker.Start()
+    End Sub
+
+    <Fact>
+    Public Sub OpensWithTheLayoutsBaysLabelsBackgroundsAndTrayIcon()
+        Dim board As frmManager = OpenBoard()
+
+        Assert.Equal({"00.00", "00.01", "01.00", "RACK"}, board.Controls.OfType(Of myStripHolder)().Select(Function(b) CStr(b.Tag)).OrderBy(Function(t) t).ToArray())
+        Assert.Equal({"DELIVERY", "CLEARED", "RUNWAY"}, {"00.00", "00.01", "01.00"}.Select(Function(t) Bay(board, t).HolderLabel.Text.Trim()).ToArray())
+        ' The two bays of holder 0 stand in one column, holder 1 beside them.
+        Assert.True(Bay(board, "00.01").Top > Bay(board, "00.00").Bottom And Bay(board, "01.00").Left > Bay(board, "00.00").Right)
+        Assert.Equal(Color.SkyBlue.ToArgb(), CType(board.BackgroundImage, Bitmap).GetPixel(5, 5).ToArgb())
+        Assert.Equal(Color.LightGreen.ToArgb(), CType(Bay(board, "01.00").BackgroundImage, Bitmap).GetPixel(5, 5).ToArgb())
+        Dim tray As NotifyIcon = GetType(frmManager).GetField("infoIcon", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(board)
+        Assert.True(tray.Visible)
+        Assert.Equal("Start up Complete !", LastLogLine(board))
+
+        board.Close()
+        Assert.False(tray.Visible)
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub AddsATypedAndAGenericStripRefusingAUsedCallsign()
+        Dim board As frmManager = OpenBoard()
+        Dim delivery As myStripHolder = Bay(board, "00.00")
+        AnswerCallsigns("dlh4")
+        Choose(board, delivery, board.mnuADDSTRIP_Typed.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Tag = "DEP"))
+        Assert.Equal("New DEP Strip: DLH4", LastLogLine(board))
+        ' The used callsign is refused and asked again.
+        AnswerCallsigns("DLH4|ARR", "BAW12|ARR")
+        Choose(board, delivery, board.mnuADDSTRIP_Generic)
+
+        Assert.Equal({"DLH4", "BAW12"}, CallSigns(delivery))
+        Assert.Equal({"DEP", "ARR"}, delivery.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.StripType).ToArray())
+        Assert.Equal("DELIVERY (2)", delivery.HolderLabel.Text)
+        Assert.Equal({"DLH4", "BAW12"}, SavedOrder("00.00"))
+        Assert.Contains("|DLH4", File.ReadAllText(Strip(board, "DLH4").DATfile))
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A board whose DELIVERY bay holds the DEP strips of the given callsigns, added from its menu.
+    ''' </summary>
+    Private Shared Function BoardWithStrips(ParamArray callsigns() As String) As frmManager
+        Dim board As frmManager = OpenBoard()
+        For Each callsign As String In callsigns
+            AnswerCallsigns(callsign)
+            Choose(board, Bay(board, "00.00"), board.mnuADDSTRIP_Typed.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Tag = "DEP"))
+        Next
+        Return board
+    End Function
+
+    <Fact>
+    Public Sub RemovesAStripAndEmptiesABay()
+        Dim board As frmManager = BoardWithStrips("DLH4", "BAW12", "AFR1")
+        Dim delivery As myStripHolder = Bay(board, "00.00")
+        Dim removed As myFlightStrip = Strip(board, "BAW12")
+        Choose(board, removed, board.mnuRemoveStrip)
+        Assert.Equal({"DLH4", "AFR1"}, CallSigns(delivery))
+        Assert.Equal({"DLH4", "AFR1"}, SavedOrder("00.00"))
+        Assert.False(File.Exists(removed.IMGfile))
+        Assert.Equal("Removed Strip BAW12 from DELIVERY", LastLogLine(board))
+
+        ' The bay is emptied only once the warning is confirmed.
+        AnswerDialogs("!No")
+        Choose(board, delivery, board.mnuEmptyBay)
+        Assert.Equal(2, CallSigns(delivery).Length)
+        AnswerDialogs("!Yes")
+        Choose(board, delivery, board.mnuEmptyBay)
+        Assert.Empty(CallSigns(delivery))
+        Assert.Empty(SavedOrder("00.00"))
+        Assert.Empty(Directory.GetFiles(delivery.BaseDir))
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub MarksAStripPrintedAndToBeRemovedAndBack()
+        Dim board As frmManager = BoardWithStrips("DLH4")
+        Dim dlh4 As myFlightStrip = Strip(board, "DLH4")
+        Choose(board, dlh4, board.mnuPrinted)
+        Choose(board, dlh4, board.mnuToBeRemoved)
+        Assert.True(dlh4.AlreadyPrinted)
+        Assert.InRange(dlh4.RemoveTime, Now.AddSeconds(590), Now.AddSeconds(600))
+        ' The menu shows both marks; choosing them again takes them off.
+        Choose(board, dlh4, board.mnuPrinted)
+        Assert.True(board.mnuToBeRemoved.Checked)
+        Choose(board, dlh4, board.mnuToBeRemoved)
+        Assert.False(dlh4.AlreadyPrinted)
+        Assert.Equal(Nothing, dlh4.RemoveTime)
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RefreshingKeepsTheStripsNotesAndResettingRebuildsItFromItsType()
+        Dim board As frmManager = BoardWithStrips("DLH4")
+        Dim dlh4 As myFlightStrip = Strip(board, "DLH4")
+        ' A note written on the strip, as the strip editor keeps it.
+        Dim note As String = "TXT|(100,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|CLEARED FL100"
+        File.AppendAllText(dlh4.DATfile, note & Environment.NewLine)
+
+        Choose(board, dlh4, board.mnuRefreshData)
+        Dim rows() As String = File.ReadAllLines(dlh4.DATfile)
+        Assert.Equal(2, rows.Length)
+        Assert.EndsWith("|DLH4", rows(0))
+        Assert.Equal(note, rows(1))
+
+        Choose(board, dlh4, board.mnuRefreshStrip)
+        Assert.Equal({rows(0)}, File.ReadAllLines(dlh4.DATfile))
+        Assert.Equal("Strip DLH4 reset", LastLogLine(board))
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' A key typed while the board's log list has the focus (WM_CHAR to that control).
+    ''' </summary>
+    Private Shared Sub Type(board As frmManager, key As Char)
+        Dim m As Message = Message.Create(board.lvwLines.Handle, &H102, New IntPtr(AscW(key)), IntPtr.Zero)
+        GetType(Control).GetMethod("ProcessKeyMessage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(board.lvwLines, {m})
+    End Sub
+
+    <Fact>
+    Public Sub TypingTheStartOfACallsignPointsAtItsStrip()
+        Dim board As frmManager = BoardWithStrips("DLH4", "AFR1")
+        Type(board, "a"c)
+        Assert.True(Strip(board, "AFR1").RectangleToScreen(Strip(board, "AFR1").ClientRectangle).Contains(Cursor.Position))
+        Assert.Equal("Searching a... strip", LastLogLine(board))
+        ' Escape starts a new search.
+        Type(board, ChrW(Keys.Escape))
+        Type(board, "D"c)
+        Assert.True(Strip(board, "DLH4").RectangleToScreen(Strip(board, "DLH4").ClientRectangle).Contains(Cursor.Position))
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ClosingKeepsASessionWithStripsInOrderAndRemovesAnEmptyOne()
+        Dim board As frmManager = BoardWithStrips("DLH4", "AFR1")
+        Dim session As String = StripManager.sSessionPath
+        board.Close()
+        Assert.Equal({"DLH4", "AFR1"}, SavedOrder("00.00"))
+
+        ' The session opened again from the start window, emptied and closed.
+        Dim start As frmStart = Application.OpenForms.OfType(Of frmStart)().Single()
+        start.lstSessions.SelectedItems.Add(Path.GetFileName(session))
+        Click(start, "btnOpenSession_Click")
+        board = Application.OpenForms.OfType(Of frmManager)().Single()
+        Assert.Equal({"DLH4", "AFR1"}, CallSigns(Bay(board, "00.00")))
+        AnswerDialogs("!Yes")
+        Choose(board, Bay(board, "00.00"), board.mnuEmptyBay)
+        board.Close()
+        Assert.False(Directory.Exists(session))
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ClonesAStripAndTransformsItToAnotherType()
+        Dim board As frmManager = BoardWithStrips("DLH4")
+        ' An empty callsign adds nothing.
+        AnswerCallsigns("")
+        Choose(board, Strip(board, "DLH4"), board.mnuCloneStrip)
+        AnswerCallsigns("DLH5")
+        Choose(board, Strip(board, "DLH4"), board.mnuCloneStrip)
+        Assert.Equal({"DLH4", "DLH5"}, CallSigns(Bay(board, "00.00")))
+        Assert.Equal("DEP", Strip(board, "DLH5").StripType)
+
+        AnswerCallsigns("|ARR")
+        Choose(board, Strip(board, "DLH5"), board.mnuTransformStrip)
+        Dim dlh5 As myFlightStrip = Strip(board, "DLH5")
+        Assert.Equal("ARR", dlh5.StripType)
+        Assert.StartsWith("#ARR", File.ReadAllText(dlh5.INIfile))
+        Using picture As New Bitmap(dlh5.IMGfile)
+            Assert.Equal(Color.LightPink.ToArgb(), picture.GetPixel(390, 55).ToArgb())
+        End Using
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+    End Sub
+
+End Class
