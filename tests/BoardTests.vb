@@ -30,14 +30,6 @@ Public Class BoardTests
         Return Application.OpenForms.OfType(Of frmManager)().Single()
     End Function
 
-    Private Shared Function Bay(board As frmManager, tag As String) As myStripHolder
-        Return board.Controls.OfType(Of myStripHolder)().Single(Function(b) b.Tag = tag)
-    End Function
-
-    Private Shared Function CallSigns(bay As myStripHolder) As String()
-        Return bay.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.CallSign).ToArray()
-    End Function
-
     Private Shared Function Strip(board As frmManager, callsign As String) As myFlightStrip
         Return board.Controls.OfType(Of myStripHolder)().SelectMany(Function(b) b.Controls.OfType(Of myFlightStrip)()).Single(Function(s) s.CallSign = callsign)
     End Function
@@ -105,9 +97,8 @@ Public Class BoardTests
         Assert.True(tray.Visible)
         Assert.Equal("Start up Complete !", LastLogLine(board))
 
-        board.Close()
+        CloseBoard(board)
         Assert.False(tray.Visible)
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
     End Sub
 
     <Fact>
@@ -126,8 +117,7 @@ Public Class BoardTests
         Assert.Equal("DELIVERY (2)", delivery.HolderLabel.Text)
         Assert.Equal({"DLH4", "BAW12"}, SavedOrder("00.00"))
         Assert.Contains("|DLH4", File.ReadAllText(Strip(board, "DLH4").DATfile))
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
     ''' <summary>
@@ -162,8 +152,7 @@ Public Class BoardTests
         Assert.Empty(CallSigns(delivery))
         Assert.Empty(SavedOrder("00.00"))
         Assert.Empty(Directory.GetFiles(delivery.BaseDir))
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
     <Fact>
@@ -180,8 +169,7 @@ Public Class BoardTests
         Choose(board, dlh4, board.mnuToBeRemoved)
         Assert.False(dlh4.AlreadyPrinted)
         Assert.Equal(Nothing, dlh4.RemoveTime)
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
     <Fact>
@@ -201,8 +189,7 @@ Public Class BoardTests
         Choose(board, dlh4, board.mnuRefreshStrip)
         Assert.Equal({rows(0)}, File.ReadAllLines(dlh4.DATfile))
         Assert.Equal("Strip DLH4 reset", LastLogLine(board))
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
     ''' <summary>
@@ -223,8 +210,7 @@ Public Class BoardTests
         Type(board, ChrW(Keys.Escape))
         Type(board, "D"c)
         Assert.True(Strip(board, "DLH4").RectangleToScreen(Strip(board, "DLH4").ClientRectangle).Contains(Cursor.Position))
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
     <Fact>
@@ -242,9 +228,8 @@ Public Class BoardTests
         Assert.Equal({"DLH4", "AFR1"}, CallSigns(Bay(board, "00.00")))
         AnswerDialogs("!Yes")
         Choose(board, Bay(board, "00.00"), board.mnuEmptyBay)
-        board.Close()
+        CloseBoard(board)
         Assert.False(Directory.Exists(session))
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
     End Sub
 
     <Fact>
@@ -266,8 +251,7 @@ Public Class BoardTests
         Using picture As New Bitmap(dlh5.IMGfile)
             Assert.Equal(Color.LightPink.ToArgb(), picture.GetPixel(390, 55).ToArgb())
         End Using
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().Single().Dispose()
+        CloseBoard(board)
     End Sub
 
 End Class

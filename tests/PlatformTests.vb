@@ -29,19 +29,6 @@ Public Class PlatformTests
         Return board
     End Function
 
-    Private Shared Function Bay(board As frmManager, tag As String) As myStripHolder
-        Return board.Controls.OfType(Of myStripHolder)().Single(Function(h) h.Tag = tag)
-    End Function
-
-    Private Shared Function CallSigns(holder As myStripHolder) As String()
-        Return holder.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.CallSign).ToArray()
-    End Function
-
-    Private Shared Sub CloseBoard(board As frmManager)
-        board.Close()
-        Application.OpenForms.OfType(Of frmStart)().ToList().ForEach(Sub(f) f.Dispose())
-    End Sub
-
     <Fact>
     Public Sub AStripReopensWithTheTemplateOfItsTypeWhateverTheCase()
         Dim board As frmManager = OpenBoard("AZA1")

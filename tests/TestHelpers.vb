@@ -48,6 +48,22 @@ Public Module TestHelpers
                                    Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 
+    Public Function Bay(board As frmManager, tag As String) As myStripHolder
+        Return board.Controls.OfType(Of myStripHolder)().Single(Function(h) h.Tag = tag)
+    End Function
+
+    Public Function CallSigns(holder As myStripHolder) As String()
+        Return holder.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.CallSign).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Closes the board and the start window it brings back.
+    ''' </summary>
+    Public Sub CloseBoard(board As frmManager)
+        board.Close()
+        Application.OpenForms.OfType(Of frmStart)().ToList().ForEach(Sub(f) f.Dispose())
+    End Sub
+
     Public Function RadioNamed(panel As Control, text As String) As RadioButton
         Return panel.Controls.OfType(Of RadioButton)().First(Function(b) b.Text = text)
     End Function
