@@ -47,19 +47,27 @@ Public Class PlatformTests
         Dim drag As New DragEventArgs(board.StripDragData(strip), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)
         GetType(frmManager).GetField("dragInitiator", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(board, strip)
 
-        Raise(Bay(board, "00.01"), "DragDrop", drag)
+        DropOn(Bay(board, "00.01"), 5, drag)
         Assert.Equal({"AZA1"}, CallSigns(Bay(board, "00.01")))
         Assert.True(File.Exists(Path.Combine(StripManager.sSessionPath, "TEMP_00.01", "AZA1.png")))
 
-        Raise(board.Controls.OfType(Of myStripHolderLabel)().Single(Function(l) l.Name = "lblBayBottom.00.00"), "DragDrop", drag)
+        DropOn(board.Controls.OfType(Of myStripHolderLabel)().Single(Function(l) l.Name = "lblBayBottom.00.00"), 5, drag)
         Assert.Equal({"BAW2", "AZA1"}, CallSigns(Bay(board, "00.00")))
 
-        Raise(Bay(board, "00.00").Controls.OfType(Of myFlightStrip)().First(), "DragDrop", drag)
+        DropOn(Bay(board, "00.00").Controls.OfType(Of myFlightStrip)().First(), 5, drag)
         Assert.Equal({"AZA1", "BAW2"}, CallSigns(Bay(board, "00.00")))
 
-        Raise(board, "DragDrop", drag)
+        DropOn(board, 100, drag)
         Assert.Equal({"AZA1"}, CallSigns(Bay(board, "RACK")))
         CloseBoard(board)
+    End Sub
+
+    ''' <summary>
+    ''' The drop targets read where the pointer is, so it is put over the target first.
+    ''' </summary>
+    Private Shared Sub DropOn(ByVal target As Control, ByVal y As Integer, ByVal drag As DragEventArgs)
+        Cursor.Position = target.PointToScreen(New Point(5, y))
+        Raise(target, "DragDrop", drag)
     End Sub
 
     <Fact>
