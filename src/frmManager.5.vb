@@ -219,10 +219,11 @@ Partial Public Class frmManager
                 Dim sType As String = Path.GetFileNameWithoutExtension(sFiles(i)).ToUpper
                 mnuItems(i).Tag = sType
                 mnuItems(i).Text = sType & " strip"
-                If File.Exists(NameOnDisk(sStripsSourcePath & Path.DirectorySeparatorChar & sType & "." & sImageFormat)) Then
+                Dim sImage As String = NameOnDisk(sStripsSourcePath & Path.DirectorySeparatorChar & sType & "." & sImageFormat)
+                If File.Exists(sImage) Then
                     ' Disposing the loaded bitmap releases the file lock that Image.FromFile
                     ' holds, and the menu keeps only the resized result.
-                    Using bmp As Bitmap = CType(Image.FromFile(NameOnDisk(sStripsSourcePath & Path.DirectorySeparatorChar & sType & "." & sImageFormat)), Bitmap)
+                    Using bmp As Bitmap = CType(Image.FromFile(sImage), Bitmap)
                         mnuItems(i).Image = ResizeImage(bmp, New Size(16, 16), False)
                     End Using
                 End If

@@ -1,9 +1,7 @@
-Imports System.Reflection
-
 Public Class StripPainterTests
 
     Private Sub Mouse(canvas As PictureBox, what As String, x As Integer, y As Integer)
-        GetType(Control).GetMethod("OnMouse" & what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(canvas, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Raise(canvas, "Mouse" & what, New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
     End Sub
 
     Private Sub Drag(canvas As PictureBox, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)

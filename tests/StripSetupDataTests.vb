@@ -1,9 +1,7 @@
-Imports System.Reflection
-
 Public Class StripSetupDataTests
 
     Private Sub Mouse(target As Control, what As String, button As MouseButtons, x As Integer, y As Integer)
-        GetType(Control).GetMethod("OnMouse" & what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New MouseEventArgs(button, 1, x, y, 0)})
+        Raise(target, "Mouse" & what, New MouseEventArgs(button, 1, x, y, 0))
     End Sub
 
     <Fact>
