@@ -118,7 +118,7 @@ Partial Public Class frmManageSymbols
                 ' With base C:\Sym, group ARROWS and name Left, the path checked is
                 ' C:\Sym\ARROWS\Left.<sImageFormat>. At root, both the group and its separator
                 ' drop out.
-                If System.IO.File.Exists(sNewIcon) Then
+                If System.IO.File.Exists(StripManager.NameOnDisk(sNewIcon)) Then
                     MessageBox.Show(sNewIcon & vbCrLf & "Symbol already exist  !", StripManager.sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Else ' Symbol do not exist; save it ?
 
@@ -541,7 +541,7 @@ Partial Public Class frmManageSymbols
                     ' Ensure that the selected icon name do not already exist
                     Dim sNewIcon As String = StripManager.sImgFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & sCurrentFolder & System.IO.Path.DirectorySeparatorChar & sIconName & "." & StripManager.sImageFormat
 
-                    If System.IO.File.Exists(sNewIcon) Then
+                    If System.IO.File.Exists(StripManager.NameOnDisk(sNewIcon)) Then
                         MessageBox.Show(sNewIcon & vbCrLf & "Symbol already exist  !", StripManager.sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     Else ' Save new symbol
                         'Save image to selected folder
@@ -589,7 +589,7 @@ Partial Public Class frmManageSymbols
                 ' File name or subfolder scheme
                 Dim sNewFolder As String = StripManager.sImgFolder & IO.Path.DirectorySeparatorChar & sSymbolGroup
                 ' Files and folders share one name space, so either would block the new folder.
-                If IO.File.Exists(sNewFolder) Or IO.Directory.Exists(sNewFolder) Then
+                If IO.File.Exists(StripManager.NameOnDisk(sNewFolder)) Or IO.Directory.Exists(StripManager.NameOnDisk(sNewFolder)) Then
                     MessageBox.Show(sNewFolder & vbCrLf & "Group or Symbol already exist  !", StripManager.sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     ' retry
                 Else

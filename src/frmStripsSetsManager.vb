@@ -606,7 +606,7 @@ Public Class frmStripsSetsManager
 
             sImage = sStripTemplateFolder & IIf(sCurrentFolder = "", "", Path.DirectorySeparatorChar) & sCurrentFolder & Path.DirectorySeparatorChar & sCloneName & "." & sImageFormat
 
-            If File.Exists(sImage) Then
+            If File.Exists(NameOnDisk(sImage)) Then
                 MessageBox.Show(sCloneName & vbCrLf & vbLf & "Strip already exist  !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
                 Try
@@ -706,7 +706,7 @@ Public Class frmStripsSetsManager
             If IsValidFileName(sNewFolder) Then
                 Dim sNewFolderPath As String = sStripTemplateFolder & Path.DirectorySeparatorChar & sNewFolder
 
-                If File.Exists(sNewFolderPath) Or Directory.Exists(sNewFolderPath) Then
+                If File.Exists(NameOnDisk(sNewFolderPath)) Or Directory.Exists(NameOnDisk(sNewFolderPath)) Then
                     MessageBox.Show(sNewFolder & vbCrLf & "Strips Set already exist  !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Else
                     Try
@@ -747,7 +747,7 @@ Public Class frmStripsSetsManager
                             If IsValidFileName(sCloneName) Then
                                 Dim sNewFolderPath As String = sStripTemplateFolder & Path.DirectorySeparatorChar & sCloneName
 
-                                If File.Exists(sNewFolderPath) Or Directory.Exists(sNewFolderPath) Then
+                                If File.Exists(NameOnDisk(sNewFolderPath)) Or Directory.Exists(NameOnDisk(sNewFolderPath)) Then
                                     MessageBox.Show(sCloneName & vbCrLf & "Strips Set already exist !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 Else
                                     Try
@@ -878,7 +878,7 @@ Public Class frmStripsSetsManager
 
             ' Only the image file is checked, so a leftover .ini with the same name is
             ' overwritten.
-            If File.Exists(strippath) Then
+            If File.Exists(NameOnDisk(strippath)) Then
                 MessageBox.Show(strippath & vbCrLf & "Strip already exist  !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Else
                 SaveStripDefault(sThisStripName, bResize)

@@ -25,15 +25,15 @@ Public Class StripSetsTests
             Raise(f.flpButtons, "MouseUp", RightClick(5, 5))
             AnswerDialogs("SETA")
             f.mnuAddGroup.PerformClick()
-            ' A used name is refused and asked again.
+            ' A used name, in any case, is refused and asked again.
             Raise(f.flpButtons, "MouseUp", RightClick(5, 5))
-            AnswerDialogs("SETA", "!OK", "SETB")
+            AnswerDialogs("seta", "!OK", "SETB")
             f.mnuAddGroup.PerformClick()
             Assert.True(Directory.Exists(Path.Combine(sets, "SETB")))
 
             NewImage(Path.Combine(sets, "SETA"), "STRIPA.png", 40, 10, Color.Red)
             Raise(RadioNamed(f.flpButtons, "SETA"), "MouseDown", RightClick(2, 2))
-            AnswerDialogs("SETC")
+            AnswerDialogs("setb", "!OK", "SETC")
             f.mnuCloneGroup.PerformClick()
             Assert.True(File.Exists(Path.Combine(sets, "SETC", "STRIPA.png")))
 
@@ -62,7 +62,7 @@ Public Class StripSetsTests
             AnswerDialogs("STRIPA")
             DropFile(f.pb, NewImage(source, "STRIPA.png", 400, 60, Color.Yellow))
             ' The set's strips are 400 x 60 now, so the next image is resized; its name is taken.
-            AnswerDialogs("!Yes", "STRIPA", "!OK", "STRIPB")
+            AnswerDialogs("!Yes", "stripa", "!OK", "STRIPB")
             DropFile(f.pb, NewImage(source, "B.png", 300, 40, Color.SkyBlue))
             AnswerDialogs("!OK")
             DropFile(f.pb, notImage)
@@ -106,7 +106,7 @@ Public Class StripSetsTests
         Using f As New frmStripsSetsManager
             f.Show()
             RightClickItem(f, "STRIPA")
-            AnswerDialogs("STRIPA", "!OK", "STRIPD")
+            AnswerDialogs("stripa", "!OK", "STRIPD")
             f.mnuCloneStrip.PerformClick()
             Assert.Equal({"#STRIPD", "@ROUTE_BREAK=30", "@RMK_BREAK=30", "CALLSIGN"}, File.ReadAllLines(Path.Combine(folder, "STRIPD.ini")))
 

@@ -9,7 +9,7 @@ Public Class SymbolsTests
             AnswerDialogs("GRPA")
             f.mnuAddGroup.PerformClick()
             Raise(f.flpButtons, "MouseUp", RightClick(5, 5))
-            AnswerDialogs("GRPA", "!OK", "GRPB")
+            AnswerDialogs("grpa", "!OK", "GRPB")
             f.mnuAddGroup.PerformClick()
             Assert.Equal({"<ROOT>", "GRPA", "GRPB"}, f.flpButtons.Controls.Cast(Of RadioButton)().Select(Function(b) b.Text).OrderBy(Function(t) t))
         End Using
@@ -27,8 +27,8 @@ Public Class SymbolsTests
             RadioNamed(f.flpButtons, "GRPA").PerformClick()
                 AnswerDialogs("SYMA")
             DropFile(f.pb, NewImage(source, "SYMA.png", 32, 32, Color.Red))
-            ' The name is taken, so it is asked again.
-            AnswerDialogs("SYMA", "!OK", "SYMB")
+            ' The name is taken, in another case too, so it is asked again.
+            AnswerDialogs("syma", "!OK", "SYMB")
             DropFile(f.pb, NewImage(source, "B.png", 24, 24, Color.Blue))
             Assert.Equal(2, f.ListView1.Items.Count)
         End Using
