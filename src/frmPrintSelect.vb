@@ -404,12 +404,11 @@ Public Class frmPrintSelect
         Dim ActualWidth As Single
         Dim ActualHeight As Single
         Dim ActualTopMargin As Integer
-        With mPrintDocument.DefaultPageSettings
-            ' Bounds and margins are in hundredths of an inch. This gives the printable width and
-            ' height between the margins.
-            ActualWidth = .Bounds.Width - .Margins.Left - .Margins.Right
-            ActualHeight = .Bounds.Height - .Margins.Top - .Margins.Bottom
-            ActualTopMargin = .Margins.Top
+        With e.MarginBounds
+            ' The area inside the margins, in hundredths of an inch: the printable width and height.
+            ActualWidth = .Width
+            ActualHeight = .Height
+            ActualTopMargin = .Top
         End With
 
         If nLastStripPrinted < 0 Then nLastStripPrinted = 0
@@ -460,10 +459,10 @@ Public Class frmPrintSelect
                                 Else
                                     printBox = ResizeImageForPrint(currentStripPrinted, ActualHeight / (currentStripPrinted.Height), dbpix, dbpiy)
                                 End If
-                                e.Graphics.DrawImage(printBox, .Margins.Left, ActualTopMargin)
-                                ' The bitmap's pixel height, plus 2, is used directly as the
-                                ' advance in page units.
-                                nCurrentTop = printBox.Height + 2
+                                ' Drawn at the size it stands for on paper, pixels / dpi inches,
+                                ' and the advance is that height plus 2.
+                                e.Graphics.DrawImage(printBox, .Margins.Left, ActualTopMargin, printBox.Width * 100 / dbpix, printBox.Height * 100 / dbpiy)
+                                nCurrentTop = printBox.Height * 100 / dbpiy + 2
                             Else
                                 Dim eW As Integer
                                 Dim eH As Integer
@@ -490,7 +489,7 @@ Public Class frmPrintSelect
                             ' ActualTopMargin already includes this strip and its gap. Adding
                             ' nCurrentTop again asks whether one more strip of the same height
                             ' would still fit above the bottom margin. If not, the page ends here.
-                            If (ActualTopMargin + nCurrentTop) > .Bounds.Height - .Margins.Bottom Then
+                            If (ActualTopMargin + nCurrentTop) > e.MarginBounds.Bottom Then
                                 If ayPrintStrips.Count > 0 Then
                                     e.HasMorePages = True
                                 Else

@@ -254,4 +254,32 @@ Public Class BoardTests
         CloseBoard(board)
     End Sub
 
+    ''' <summary>
+    ''' The DELIVERY bay's print window (its menu's Print Strips) with its strip DLH4 ticked, on
+    ''' the given board or a new one.
+    ''' </summary>
+    Private Shared Function PrintWindow(Optional board As frmManager = Nothing) As frmPrintSelect
+        board = If(board, BoardWithStrips("DLH4"))
+        Choose(board, Bay(board, "00.00"), board.mnuPrint)
+        Return Application.OpenForms.OfType(Of frmPrintSelect)().Single()
+    End Function
+
+    Private Shared Sub ClosePrintWindowAndBoard(f As frmPrintSelect)
+        f.Close()
+        CloseBoard(Application.OpenForms.OfType(Of frmManager)().Single())
+    End Sub
+
+    <PrinterFact>
+    Public Sub FitsAStripBetweenTheMargins()
+        Dim f As frmPrintSelect = PrintWindow()
+        ' The print dialog is answered with a controller that keeps the pages, 1 pixel a 1/100 in.
+        Dim pages As New Printing.PreviewPrintController
+        AnswerDialogs(Sub() f.PrintDialog1.Document.PrintController = pages)
+        f.btnPrint.PerformClick()
+        ' A4 with 1 in margins: the strip is 6.27 in wide, as wide as the space between them.
+        Dim page As Bitmap = pages.GetPreviewPageInfo()(0).Image
+        Assert.InRange(Enumerable.Range(0, page.Width).Count(Function(x) page.GetPixel(x, 150).ToArgb() = Color.LightYellow.ToArgb()), 612, 642)
+        ClosePrintWindowAndBoard(f)
+    End Sub
+
 End Class

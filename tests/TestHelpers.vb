@@ -110,3 +110,14 @@ Public Module TestHelpers
     End Sub
 
 End Module
+
+''' <summary>
+''' A test of the print window, which needs a printer set up (.ci/run sets up CUPS's PDF printer);
+''' skipped where there is none. No test prints on paper.
+''' </summary>
+Public Class PrinterFactAttribute
+    Inherits FactAttribute
+    Public Sub New()
+        If Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0 Then Skip = "no printer is set up"
+    End Sub
+End Class
