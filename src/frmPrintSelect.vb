@@ -364,6 +364,9 @@ Public Class frmPrintSelect
 
     End Sub
     Private Sub PrintAll(Optional ByVal bPreview As Boolean = False)
+        ' Mono's print dialog wraps the document's controller, and its preview keeps any wrapped one
+        ' it finds, so each print or preview starts from a plain controller.
+        mPrintDocument.PrintController = New StandardPrintController
         nLastStripPrinted = 0
         Dim lastReturn As System.Windows.Forms.DialogResult
         If bPreview Then

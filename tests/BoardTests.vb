@@ -282,4 +282,24 @@ Public Class BoardTests
         ClosePrintWindowAndBoard(f)
     End Sub
 
+    <PrinterFact>
+    Public Sub APreviewAfterAPrintPrintsNothingAndAPrintAfterAPreviewPrints()
+        Dim f As frmPrintSelect = PrintWindow()
+        Dim previews As New List(Of Boolean)
+        Dim noted As Printing.PrintEventHandler =
+            Sub(sender, e)
+                previews.Add(sender.PrintController.IsPreview)
+                ' A run to the printer stops before any paper; the preview closes once drawn.
+                e.Cancel = Not sender.PrintController.IsPreview
+                If f.PrintPreviewDialog1.Visible Then f.PrintPreviewDialog1.BeginInvoke(New MethodInvoker(AddressOf f.PrintPreviewDialog1.Close))
+            End Sub
+        AnswerDialogs(Sub() AddHandler f.PrintDialog1.Document.BeginPrint, noted)
+        f.btnPrint.PerformClick()
+        f.btnPreview.PerformClick()
+        AnswerDialogs("!OK")
+        f.btnPrint.PerformClick()
+        Assert.Equal({False, True, False}, previews)
+        ClosePrintWindowAndBoard(f)
+    End Sub
+
 End Class
