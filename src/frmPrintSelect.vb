@@ -126,7 +126,7 @@ Public Class frmPrintSelect
                 ' The saved paper settings are a BinaryFormatter stream despite the .INI name. Any
                 ' read or cast failure is ignored and the printer defaults stay.
                 Using fs As Stream = File.OpenRead(sFileName)
-                    Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+                    Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter() With {.SurrogateSelector = New PrinterSettingsLeftOut}
                     Dim oPS As Object = bf.Deserialize(fs)
                     Dim printSettings As Drawing.Printing.PageSettings = CType(oPS, Drawing.Printing.PageSettings)
                     PageSetupDialog1.PageSettings = printSettings
@@ -355,7 +355,7 @@ Public Class frmPrintSelect
             ' Overwrites the file that Load reads back. Only reached when the user pressed OK.
             If File.Exists(sFileName) Then File.Delete(sFileName)
             Using fs As Stream = File.Create(sFileName)
-                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter() With {.SurrogateSelector = New PrinterSettingsLeftOut}
                 bf.Serialize(fs, PageSetupDialog1.PageSettings)
             End Using
         Else : Exit Sub
@@ -363,6 +363,23 @@ Public Class frmPrintSelect
         End If
 
     End Sub
+    ''' <summary>
+    ''' Leaves the PrinterSettings out of the saved paper settings, as Mono's are not serializable
+    ''' (their resolution and paper size collections): written as nothing, read back as the default
+    ''' printer's.
+    ''' </summary>
+    Private Class PrinterSettingsLeftOut
+        Inherits Runtime.Serialization.SurrogateSelector
+        Implements Runtime.Serialization.ISerializationSurrogate
+        Public Sub New()
+            AddSurrogate(GetType(PrinterSettings), New Runtime.Serialization.StreamingContext(Runtime.Serialization.StreamingContextStates.All), Me)
+        End Sub
+        Public Sub GetObjectData(ByVal obj As Object, ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext) Implements Runtime.Serialization.ISerializationSurrogate.GetObjectData
+        End Sub
+        Public Function SetObjectData(ByVal obj As Object, ByVal info As Runtime.Serialization.SerializationInfo, ByVal context As Runtime.Serialization.StreamingContext, ByVal selector As Runtime.Serialization.ISurrogateSelector) As Object Implements Runtime.Serialization.ISerializationSurrogate.SetObjectData
+            Return New PrinterSettings
+        End Function
+    End Class
     Private Sub PrintAll(Optional ByVal bPreview As Boolean = False)
         ' Mono's print dialog wraps the document's controller, and its preview keeps any wrapped one
         ' it finds, so each print or preview starts from a plain controller.

@@ -302,4 +302,23 @@ Public Class BoardTests
         ClosePrintWindowAndBoard(f)
     End Sub
 
+    <PrinterFact>
+    Public Sub PaperDefaultsComeBackInTheNextPrintWindow()
+        Dim f As frmPrintSelect = PrintWindow()
+        AnswerDialogs(Sub()
+                          Dim setup As Form = Application.OpenForms.Cast(Of Form)().Single(Function(w) w.Text = "Page Setup")
+                          CType(setup.Controls.Find("radio_landscape", True)(0), RadioButton).Checked = True
+                          setup.Controls.Find("textbox_left", True)(0).Text = "2"
+                      End Sub)
+        f.btnPrintDefaults.PerformClick()
+        Dim saved As Printing.Margins = f.PageSetupDialog1.PageSettings.Margins
+        f.Close()
+
+        f = PrintWindow(Application.OpenForms.OfType(Of frmManager)().Single())
+        ' The window hands its print document's page settings to the page setup.
+        Assert.True(f.PageSetupDialog1.PageSettings.Landscape)
+        Assert.Equal(saved, f.PageSetupDialog1.PageSettings.Margins)
+        ClosePrintWindowAndBoard(f)
+    End Sub
+
 End Class
