@@ -451,7 +451,7 @@ Module StripManager
         StripFile = sSource.Substring(0, sSource.Length - 4) & ".INI"
         If FileExists(StripFile) Then
             Dim contents As String = System.IO.File.ReadAllText(StripFile)
-            Splitter = contents.Split(Environment.NewLine)
+            Splitter = contents.Split(vbCrLf.ToCharArray)
             ' The strip type is the first line of the ini, with '#' removed and uppercased.
             Return Splitter(0).Replace("#", "").ToUpper
         Else

@@ -461,7 +461,7 @@ Partial Public Class frmManager
         Dim sDataFile As String = sSessionPath + Path.DirectorySeparatorChar + "TEMP_" + sBay + System.IO.Path.DirectorySeparatorChar + sSource + ".INI"
 
         Dim sFile As String = File.ReadAllText(sDataFile)
-        Dim sArray() As String = sFile.Split(Environment.NewLine)
+        Dim sArray() As String = sFile.Split(vbCrLf.ToCharArray)
         Dim sStripType As String
 
         sStripType = sArray(0).Replace("#", "").ToUpper

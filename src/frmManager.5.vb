@@ -50,14 +50,14 @@ Partial Public Class frmManager
                                 Windows.Forms.Cursor.Position = strip.PointToScreen(New Point(stripW \ 2, stripH \ 2))
                                 ' On a match the typed text is kept, so further keys narrow the
                                 ' same search.
+                                ResumeTimer()
                                 Exit Sub
                             End If
                         Next
                     End If
                 End With
             Next
-            ' When nothing matches, the timer resumes, the text is cleared and a beep signals the
-            ' miss.
+            ' When nothing matches, the text is cleared and a beep signals the miss.
             ResumeTimer()
             sSearch = ""
             Beep()

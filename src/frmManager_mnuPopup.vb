@@ -318,7 +318,7 @@ Partial Public Class frmManager
             Dim FrmC As New frmRequestCallsign
             FrmC.Tag = sStripsSourcePath
             ' The form is prepared with network data only when pilots are online.
-            If CurrentOnlineNetwork.PilotsCount > 0 Then FrmC.PrepareForm(CurrentOnlineNetwork, "")
+            If CurrentOnlineNetwork.PilotsCount > 0 Then FrmC.PrepareForm(CurrentOnlineNetwork, "") Else FrmC.PrepareForm(Nothing, "")
             Dim sTitle As String = ""
             Dim sAdvise As String = "Select Strip Type"
             FrmC.lblAdvise.Text = sAdvise
@@ -365,7 +365,7 @@ Partial Public Class frmManager
             If sThisCallsign = "" Then Exit Sub
             Dim FrmC As New frmRequestCallsign
             FrmC.Tag = sStripsSourcePath
-            If CurrentOnlineNetwork.PilotsCount > 0 Then FrmC.PrepareForm(CurrentOnlineNetwork, "")
+            If CurrentOnlineNetwork.PilotsCount > 0 Then FrmC.PrepareForm(CurrentOnlineNetwork, "") Else FrmC.PrepareForm(Nothing, "")
             Dim sTitle As String = ""
             Dim sAdvise As String = "Select Strip Type"
             FrmC.lblAdvise.Text = sAdvise

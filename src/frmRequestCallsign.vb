@@ -227,8 +227,11 @@ Public Class frmRequestCallsign
 
     Private lst As New List(Of String)
 
-    Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
-        If ListView1.Visible Then
+    ''' <summary>
+    ''' OK's checks run as the dialog closes, where Windows and Mono both let them keep it open.
+    ''' </summary>
+    Private Sub frmRequestCallsign_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If DialogResult = Windows.Forms.DialogResult.OK AndAlso ListView1.Visible Then
             If ListView1.Items.Count > 0 Then
                 If ListView1.Items.Count = 1 Then
                     _WhichImage = ListView1.Items(0).Tag
@@ -249,6 +252,7 @@ Public Class frmRequestCallsign
                 End If
 
             End If
+            e.Cancel = (DialogResult = Windows.Forms.DialogResult.None)
         End If
 
     End Sub

@@ -3,21 +3,22 @@ Imports System.Reflection
 Public Class BoardTests
 
     ''' <summary>
-    ''' A layout TOWER on the strip set TWR (DEP, whose data row shows the callsign, and ARR):
+    ''' A layout TOWER on the strip set TWR (DEP, whose data row shows the callsign, and ARR, both
+    ''' written with Windows line ends):
     ''' holder 0 with the bays DELIVERY and CLEARED, holder 1 with RUNWAY; a board background and a
     ''' bay background in the template's folder. A new session is started on it from the start
-    ''' window, which opens the board.
+    ''' window, which opens the board. The layout's data source and interface settings are given.
     ''' </summary>
-    Private Shared Function OpenBoard() As frmManager
+    Friend Shared Function OpenBoard(Optional settings As String = "OnlineDataSource=1") As frmManager
         StartInTempAppData()
         Dim strips As String = Path.Combine(StripManager.sStripTemplateFolder, "TWR")
         Directory.CreateDirectory(strips)
         NewImage(strips, "DEP.png", 400, 60, Color.LightYellow)
         NewImage(strips, "ARR.png", 400, 60, Color.LightPink)
-        File.WriteAllText(Path.Combine(strips, "DEP.ini"), "#DEP" & vbLf & "DATA|(10,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|%CSIGN%" & vbLf)
-        File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbLf)
+        File.WriteAllText(Path.Combine(strips, "DEP.ini"), "#DEP" & vbCrLf & "DATA|(10,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|%CSIGN%" & vbCrLf)
+        File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbCrLf)
         File.WriteAllText(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER.ini"), String.Join(vbLf,
-            "[Settings]", "Name=TOWER", "Holders=2", "Strips=TWR", "OnlineDataSource=1",
+            "[Settings]", "Name=TOWER", "Holders=2", "Strips=TWR", settings,
             "[Holder.0]", "BAYxHolder=2", "BayLabel.0=DELIVERY", "BayLabel.1=CLEARED", "[Holder.1]", "BayLabel.0=RUNWAY"))
         Dim pictures As String = Directory.CreateDirectory(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER")).FullName
         NewImage(pictures, "background.png", 50, 50, Color.SkyBlue)
@@ -38,7 +39,7 @@ Public Class BoardTests
     ''' A right click on a bay or a strip (WM_CONTEXTMENU) opens the board's popup menu; the item
     ''' is then chosen.
     ''' </summary>
-    Private Shared Sub Choose(board As frmManager, target As Control, item As ToolStripMenuItem)
+    Friend Shared Sub Choose(board As frmManager, target As Control, item As ToolStripMenuItem)
         Dim p As Point = target.PointToScreen(New Point(5, 5))
         Dim m As Message = Message.Create(target.Handle, &H7B, target.Handle, New IntPtr(p.Y << 16 Or p.X))
         GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {m})
@@ -62,7 +63,9 @@ Public Class BoardTests
     ''' Answers, in turn, each showing of the callsign dialog (frmRequestCallsign): "CALLSIGN|TYPE"
     ''' types the callsign (none when empty), picks the strip type when given and clicks OK.
     ''' </summary>
-    Private Shared Sub AnswerCallsigns(ParamArray answers() As String)
+    Private Shared advice As String
+
+    Friend Shared Sub AnswerCallsigns(ParamArray answers() As String)
         Dim pending As New Queue(Of String)(answers)
         Dim watched As New HashSet(Of Form)
         Dim answered As Boolean
@@ -79,6 +82,8 @@ Public Class BoardTests
                 If answer(0) <> "" Then dialog.txtName.Text = answer(0)
                 If answer.Length > 1 Then dialog.ListView1.Items.Cast(Of ListViewItem)().First(Function(i) i.Text = answer(1)).Selected = True
                 dialog.btnOK.PerformClick()
+                ' A refused answer keeps the dialog open with its advice; the next answer goes to it.
+                If dialog.DialogResult = DialogResult.None Then answered = False : advice = dialog.lblAdvise.Text
             End Sub
         ticker.Start()
     End Sub
@@ -102,15 +107,16 @@ Public Class BoardTests
     End Sub
 
     <Fact>
-    Public Sub AddsATypedAndAGenericStripRefusingAUsedCallsign()
+    Public Sub AddsATypedAndAGenericStripRefusingAnEmptyAndAUsedCallsign()
         Dim board As frmManager = OpenBoard()
         Dim delivery As myStripHolder = Bay(board, "00.00")
         AnswerCallsigns("dlh4")
         Choose(board, delivery, board.mnuADDSTRIP_Typed.DropDownItems.Cast(Of ToolStripItem)().Single(Function(i) i.Tag = "DEP"))
         Assert.Equal("New DEP Strip: DLH4", LastLogLine(board))
-        ' The used callsign is refused and asked again.
-        AnswerCallsigns("DLH4|ARR", "BAW12|ARR")
+        ' An empty callsign is refused in the open dialog; the used one is refused and asked again.
+        AnswerCallsigns("|ARR", "DLH4|ARR", "BAW12|ARR")
         Choose(board, delivery, board.mnuADDSTRIP_Generic)
+        Assert.Equal("Please Enter CallsignStrip Type", advice)
 
         Assert.Equal({"DLH4", "BAW12"}, CallSigns(delivery))
         Assert.Equal({"DEP", "ARR"}, delivery.Controls.OfType(Of myFlightStrip)().Select(Function(s) s.StripType).ToArray())
@@ -201,11 +207,14 @@ Public Class BoardTests
     End Sub
 
     <Fact>
-    Public Sub TypingTheStartOfACallsignPointsAtItsStrip()
+    Public Sub TypingTheStartOfACallsignPointsAtItsStripAndTheClientPollGoesOn()
         Dim board As frmManager = BoardWithStrips("DLH4", "AFR1")
+        Dim poll As Timer = GetType(frmManager).GetField("myTimer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(board)
+        poll.Start()
         Type(board, "a"c)
         Assert.True(Strip(board, "AFR1").RectangleToScreen(Strip(board, "AFR1").ClientRectangle).Contains(Cursor.Position))
         Assert.Equal("Searching a... strip", LastLogLine(board))
+        Assert.True(poll.Enabled)
         ' Escape starts a new search.
         Type(board, ChrW(Keys.Escape))
         Type(board, "D"c)

@@ -133,6 +133,19 @@ Public Class OnlineClientTests
     End Sub
 
     <Fact>
+    Public Sub ABaysMenuAddsTheStripOfTheClientsSelectedCallsignWithoutNetworkData()
+        For Each client As String() In {({"IvAc", "4", "mnuADDSTRIP_IvAcSelected"}), ({"EuroScope", "7", "mnuADDSTRIP_EuroscopeSelected"})}
+            Dim stand As Process = StartClient(client(0), "")
+            Dim board As frmManager = BoardTests.OpenBoard("OnlineDataSource=" & client(1) & vbLf & "EnableInterface=1")
+            Typed(stand, "KLM100", Function() If(board.IvAc IsNot Nothing, board.IvAc.SelectedCallsign, board.ES.SelectedCallsign))
+            BoardTests.AnswerCallsigns("|ARR")
+            BoardTests.Choose(board, Bay(board, "00.00"), board.mnuPopup.Items.OfType(Of ToolStripMenuItem)().Single(Function(i) i.Name = client(2)))
+            Assert.Equal({"KLM100"}, CallSigns(Bay(board, "00.00")))
+            CloseBoard(board)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub EuroScopeGivesAndTakesTheSelection()
         Dim client As Process = StartClient("EuroScope", "")
         Dim es As New InterfaceEuroScope With {.SelectedInstance = client.Id}
