@@ -30,6 +30,9 @@ Partial Public Class frmEditStrip
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
 
             lbl.Selected = True
+            ' The edit box is the source of the style that ChangeStyle gives the label, also when the
+            ' size combo set below runs it, so it takes this label's colour first.
+            txtEdit.ForeColor = lbl.ForeColor
             UpdateStripFont(SelectedLabel)
             SelectedLabel = lbl
 
@@ -129,7 +132,7 @@ Partial Public Class frmEditStrip
         Dim g As Graphics = lbl.CreateGraphics
 
         With txtEdit
-            ' The edit box is laid over the label, 2 px right and 1 px up.
+            ' The edit box is laid over the label, 2 px right and 1 px up; the label keeps its place.
             .Left = SelectedLabel.Left + 2
             .Top = SelectedLabel.Top - 1
             .Font = SelectedLabel.Font
@@ -195,7 +198,6 @@ Partial Public Class frmEditStrip
                 ' Whitespace-only text removes the label instead of keeping an empty one.
                 If txtEdit.Text.Trim <> "" Then
                     With SelectedLabel
-                        .Location = txtEdit.Location
                         .Text = CStr(txtEdit.Text)
                         .Font = txtEdit.Font
                         .ForeColor = txtEdit.ForeColor

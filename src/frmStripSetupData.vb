@@ -579,7 +579,6 @@ Partial Public Class frmStripSetupData
       If bSave Then
         If txtEdit.Text.Trim <> "" Then ' continue only if there is something to save
           With SelectedLabel
-            .Location = txtEdit.Location
             .Text = txtEdit.Text
             .Font = txtEdit.Font
             .ForeColor = txtEdit.ForeColor

@@ -1,25 +1,32 @@
 Public Class StripEditorTests
 
-    <Fact>
-    Public Sub EditingAStripSavesItsDataFileAndRedrawsItsImage()
+    ''' <summary>
+    ''' A strip of the type ARR (a white w x h template) in a new session's bay, as the board makes
+    ''' it and hands it to the editor when it is clicked.
+    ''' </summary>
+    Private Shared Function NewStrip(w As Integer, h As Integer) As myFlightStrip
         StartInTempAppData()
         StripManager.sSessionPath = NewTempFolder()
         StripManager.sManagerConfigIni = Path.Combine(StripManager.sSessionPath, "Manager.ini")
-        File.WriteAllText(StripManager.sManagerConfigIni, "[Settings]" & vbCrLf & "DefaultFontColor=" & Color.Blue.ToArgb & vbCrLf)
         Dim strips As String = Path.Combine(StripManager.sSessionPath, "Strips")
         Directory.CreateDirectory(strips)
         File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbCrLf)
-        NewImage(strips, "ARR.png", 500, 90, Color.White)
+        NewImage(strips, "ARR.png", w, h, Color.White)
         Dim bay As String = Path.Combine(StripManager.sSessionPath, "TEMP_00.00")
         Directory.CreateDirectory(bay)
-        StripManager.stripW = 250 : StripManager.stripH = 45
-
-        ' The strip as the board makes it and hands it to the editor when it is clicked.
         Dim strip As New myFlightStrip
         strip.SetName(Path.Combine(bay, "AZA123.png"))
         strip.CallSign = "AZA123"
         strip.StripType = "ARR"
         strip.StripSourcefile = Path.Combine(strips, "ARR.ini")
+        Return strip
+    End Function
+
+    <Fact>
+    Public Sub EditingAStripSavesItsDataFileAndRedrawsItsImage()
+        Dim strip As myFlightStrip = NewStrip(500, 90)
+        File.WriteAllText(StripManager.sManagerConfigIni, "[Settings]" & vbCrLf & "DefaultFontColor=" & Color.Blue.ToArgb & vbCrLf)
+        StripManager.stripW = 250 : StripManager.stripH = 45
 
         Dim editor As New frmEditStrip
         editor.ShowStrip(strip)
@@ -42,6 +49,29 @@ Public Class StripEditorTests
             Assert.True(blue > 20, "the time is drawn on the strip's image")
         End Using
         Assert.NotNull(strip.Image)
+    End Sub
+
+    <Fact>
+    Public Sub AnEditedTextKeepsItsColourAndPlace()
+        Dim strip As myFlightStrip = NewStrip(400, 60)
+        StripManager.stripW = 400 : StripManager.stripH = 60
+        File.WriteAllText(strip.DATfile, "TXT|(200,5,80,22)|(DejaVu Sans, 12pt)|(-16776961,0,0,0,0,0,,,,)|FL080" & vbLf &
+                          "TXT|(10,30,80,22)|(DejaVu Sans, 12pt)|(-16777216,0,0,0,0,0,,,,)|REMARK" & vbLf)
+
+        Dim editor As New frmEditStrip
+        editor.ShowStrip(strip)
+        For Each edit As String() In {({"FL080", "FL120"}), ({"REMARK", "NOTE"})}
+            Dim text As myDragLabel = editor.Controls.OfType(Of myDragLabel)().Single(Function(l) l.Text = edit(0))
+            ' A double-click, as a person gives it: a click, then the double-click.
+            Raise(text, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Raise(text, "DoubleClick", EventArgs.Empty)
+            editor.txtEdit.Text = edit(1)
+            Raise(editor.txtEdit, "KeyPress", New KeyPressEventArgs(ChrW(13)))
+        Next
+        editor.Close()
+        Dim rows() As String = File.ReadAllLines(strip.DATfile)
+        Assert.Matches("^TXT\|\(200,5,\d+,22\)\|[^|]+\|\(-16776961,[^|]+\|FL120$", rows.Single(Function(r) r.EndsWith("FL120")))
+        Assert.Matches("^TXT\|\(10,30,\d+,22\)\|[^|]+\|\(-16777216,[^|]+\|NOTE$", rows.Single(Function(r) r.EndsWith("NOTE")))
     End Sub
 
 End Class

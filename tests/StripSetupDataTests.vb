@@ -5,14 +5,15 @@ Public Class StripSetupDataTests
     End Sub
 
     <Fact>
-    Public Sub AddsAndMovesDataFieldsAndSavesThemAsPlacedOnTheStrip()
+    Public Sub AddsMovesAndEditsFieldsAndSavesThemAsPlacedOnTheStrip()
         StartInTempAppData()
         Dim folder As String = NewTempFolder()
         Using bmp As New Bitmap(400, 60)
             bmp.Save(Path.Combine(folder, "DEP.png"), Imaging.ImageFormat.Png)
         End Using
         Dim data As String = Path.Combine(folder, "DEP.tmp")
-        File.WriteAllLines(data, {"@ROUTE_BREAK=30", "DATA|(10,5,44,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|%CSIGN%"})
+        File.WriteAllLines(data, {"@ROUTE_BREAK=30", "DATA|(10,5,44,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|%CSIGN%",
+                                  "TXT|(100,30,40,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|RWY"})
 
         Using f As New frmStripSetupData
             f.ShowStrip(folder, "DEP.tmp")
@@ -30,12 +31,16 @@ Public Class StripSetupDataTests
             Cursor.Position = New Point(530, 510)
             Mouse(csign, "Move", MouseButtons.Left, 35, 15)
             Mouse(csign, "Up", MouseButtons.Left, 35, 15)
+            ' A double-click on a text opens it in the edit box; Enter keeps the edit.
+            Raise(f.Controls.OfType(Of myDragLabel)().First(Function(l) l.Text = "RWY"), "DoubleClick", EventArgs.Empty)
+            Raise(f.txtEdit, "KeyPress", New KeyPressEventArgs(ChrW(13)))
             f.Close()
         End Using
 
         Dim lines() As String = File.ReadAllLines(data)
         Assert.Equal("@ROUTE_BREAK=30", lines(0))
         Assert.StartsWith("DATA|(40,15,", lines.Single(Function(l) l.EndsWith("|%CSIGN%")))
+        Assert.StartsWith("TXT|(100,30,", lines.Single(Function(l) l.EndsWith("|RWY")))
         Assert.Matches("^DATA\|\(200,\d+,\d+,\d+\)\|\(.+\)\|\(-16777216,0,0,0,0,0,,,,\)\|%DEP%$", lines.Single(Function(l) l.EndsWith("|%DEP%")))
     End Sub
 
