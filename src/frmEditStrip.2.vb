@@ -375,6 +375,10 @@ Partial Public Class frmEditStrip
         wasEditing = bEditing
         bEditing = True
 
+        ' The edit box is the source of the style that ChangeStyle gives the selected label, also
+        ' when the size combo set below runs it, so it takes that label's own colour first. A
+        ' throwaway label (font dialog, strip click) carries only a font.
+        If ctrl Is SelectedLabel Then txtEdit.ForeColor = ctrl.ForeColor
         StripFont = fnt
         tbrBold.Checked = StripFont.Bold
         tbrUnderline.Checked = StripFont.Underline

@@ -30,9 +30,6 @@ Partial Public Class frmEditStrip
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
 
             lbl.Selected = True
-            ' The edit box is the source of the style that ChangeStyle gives the label, also when the
-            ' size combo set below runs it, so it takes this label's colour first.
-            txtEdit.ForeColor = lbl.ForeColor
             UpdateStripFont(SelectedLabel)
             SelectedLabel = lbl
 

@@ -60,6 +60,11 @@ Public Class StripEditorTests
 
         Dim editor As New frmEditStrip
         editor.ShowStrip(strip)
+        ' The wheel turned down and up again over a text gives it back its size, in its own colour.
+        Dim fl080 As myDragLabel = editor.Controls.OfType(Of myDragLabel)().Single(Function(l) l.Text = "FL080")
+        For Each delta As Integer In {-120, 120}
+            Raise(fl080, "MouseWheel", New MouseEventArgs(MouseButtons.None, 0, 5, 5, delta))
+        Next
         For Each edit As String() In {({"FL080", "FL120"}), ({"REMARK", "NOTE"})}
             Dim text As myDragLabel = editor.Controls.OfType(Of myDragLabel)().Single(Function(l) l.Text = edit(0))
             ' A double-click, as a person gives it: a click, then the double-click.
