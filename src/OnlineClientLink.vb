@@ -18,7 +18,6 @@ Imports System.Net.Sockets
 Public MustInherit Class OnlineClientLink
 
     Private ReadOnly sProcessName As String
-    Private nInstance As Integer = -1
     ' Once bRemote is set, only the link opened by Open is used, never a local instance.
     Protected bRemote As Boolean
     Protected bConnected As Boolean
@@ -43,14 +42,7 @@ Public MustInherit Class OnlineClientLink
     ''' -1 while not chosen, 0 for the first instance, else the process id of the chosen one (one
     ''' that is gone also means the first).
     ''' </summary>
-    Public Property SelectedInstance As Integer
-        Get
-            Return nInstance
-        End Get
-        Set(ByVal value As Integer)
-            nInstance = value
-        End Set
-    End Property
+    Public Property SelectedInstance As Integer = -1
 
     ''' <summary>
     ''' The running instances of a client, lowest process id first.
@@ -70,7 +62,7 @@ Public MustInherit Class OnlineClientLink
         Dim pList() As Process = Instances(sProcessName)
         If pList.Length = 0 Then Return 0
         Dim nPid As Integer = pList(0).Id
-        If pList.Any(Function(p) p.Id = nInstance) Then nPid = nInstance
+        If pList.Any(Function(p) p.Id = SelectedInstance) Then nPid = SelectedInstance
         If Not File.Exists(PortFile(nPid)) Then Return 0
         Return CInt(Val(File.ReadAllText(PortFile(nPid))))
     End Function

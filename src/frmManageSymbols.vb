@@ -589,7 +589,8 @@ Partial Public Class frmManageSymbols
                 ' File name or subfolder scheme
                 Dim sNewFolder As String = StripManager.sImgFolder & IO.Path.DirectorySeparatorChar & sSymbolGroup
                 ' Files and folders share one name space, so either would block the new folder.
-                If IO.File.Exists(StripManager.NameOnDisk(sNewFolder)) Or IO.Directory.Exists(StripManager.NameOnDisk(sNewFolder)) Then
+                Dim sOnDisk As String = StripManager.NameOnDisk(sNewFolder)
+                If IO.File.Exists(sOnDisk) Or IO.Directory.Exists(sOnDisk) Then
                     MessageBox.Show(sNewFolder & vbCrLf & "Group or Symbol already exist  !", StripManager.sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     ' retry
                 Else

@@ -706,7 +706,8 @@ Public Class frmStripsSetsManager
             If IsValidFileName(sNewFolder) Then
                 Dim sNewFolderPath As String = sStripTemplateFolder & Path.DirectorySeparatorChar & sNewFolder
 
-                If File.Exists(NameOnDisk(sNewFolderPath)) Or Directory.Exists(NameOnDisk(sNewFolderPath)) Then
+                Dim sOnDisk As String = NameOnDisk(sNewFolderPath)
+                If File.Exists(sOnDisk) Or Directory.Exists(sOnDisk) Then
                     MessageBox.Show(sNewFolder & vbCrLf & "Strips Set already exist  !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Else
                     Try
@@ -747,7 +748,8 @@ Public Class frmStripsSetsManager
                             If IsValidFileName(sCloneName) Then
                                 Dim sNewFolderPath As String = sStripTemplateFolder & Path.DirectorySeparatorChar & sCloneName
 
-                                If File.Exists(NameOnDisk(sNewFolderPath)) Or Directory.Exists(NameOnDisk(sNewFolderPath)) Then
+                                Dim sOnDisk As String = NameOnDisk(sNewFolderPath)
+                                If File.Exists(sOnDisk) Or Directory.Exists(sOnDisk) Then
                                     MessageBox.Show(sCloneName & vbCrLf & "Strips Set already exist !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                                 Else
                                     Try
