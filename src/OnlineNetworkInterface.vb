@@ -47,59 +47,62 @@ Public Class OnlineNetworkInterface
     Friend Sub ParseData(ByVal sWhazzupFile As String, ByVal NetworkType As StripManager.StripDataSource)
         If Busy Then Exit Sub
         Busy = True
-        If sWhazzupFile = "" Then
-            Busy = False
-            Exit Sub
-        End If
-        Dim sFile As String = sWhazzupFile
-        If StripManager.FileExists(sFile) Then
-            Dim ServerFileDate As DateTime = FileDateTime(sFile)
-            If IsNothing(LastUpdate) Then
-                LastUpdate = ServerFileDate
-            Else
-                ' LastUpdate starts at DateTime.MinValue, so the first parse always runs. After
-                ' that the file is skipped unless it is newer and a table already exists.
-                If DateTime.Compare(ServerFileDate, LastUpdate) <= 0 And Not (IsNothing(aryPilot)) Then
-                    Busy = False
-                    Exit Sub
+        Try
+            If sWhazzupFile = "" Then
+                Busy = False
+                Exit Sub
+            End If
+            Dim sFile As String = sWhazzupFile
+            If StripManager.FileExists(sFile) Then
+                Dim ServerFileDate As DateTime = FileDateTime(sFile)
+                If IsNothing(LastUpdate) Then
+                    LastUpdate = ServerFileDate
+                Else
+                    ' LastUpdate starts at DateTime.MinValue, so the first parse always runs. After
+                    ' that the file is skipped unless it is newer and a table already exists.
+                    If DateTime.Compare(ServerFileDate, LastUpdate) <= 0 And Not (IsNothing(aryPilot)) Then
+                        Busy = False
+                        Exit Sub
+                    End If
                 End If
-            End If
-            ' The table is replaced before reading. If every read fails it stays empty, and
-            ' LastUpdate is not advanced, so the next call tries again.
-            aryPilot = New Hashtable
-            Dim sWhazzup As String = ""
-            ' Any read exception waits 100 ms and tries again. After 10 failures, about one second
-            ' in all, sWhazzup stays empty.
-            For Ctr As Integer = 1 To 10
-                Try
-                    sWhazzup = System.IO.File.ReadAllText(sFile)
-                Catch ex As Exception
-                    Threading.Thread.Sleep(100)
-                    Continue For
-                End Try
-                Exit For
-            Next
-            If sWhazzup = "" Then
-                Busy = False : Exit Sub
-            End If
+                ' The table is replaced before reading. If every read fails it stays empty, and
+                ' LastUpdate is not advanced, so the next call tries again.
+                aryPilot = New Hashtable
+                Dim sWhazzup As String = ""
+                ' Any read exception waits 100 ms and tries again. After 10 failures, about one second
+                ' in all, sWhazzup stays empty.
+                For Ctr As Integer = 1 To 10
+                    Try
+                        sWhazzup = System.IO.File.ReadAllText(sFile)
+                    Catch ex As Exception
+                        Threading.Thread.Sleep(100)
+                        Continue For
+                    End Try
+                    Exit For
+                Next
+                If sWhazzup = "" Then
+                    Busy = False : Exit Sub
+                End If
 
-            ' Rows are split on CR, or on LF if there is no CR. With CRLF endings a leading LF
-            ' stays on each row and is removed by the Trim calls later.
-            Dim Splitter() As String = sWhazzup.Split(Chr(13))
-            If Splitter.Count = 1 Then Splitter = sWhazzup.Split(Chr(10))
-            For Ctr As Integer = 0 To Splitter.Count - 1
-                If Splitter(Ctr) <> "" Then
-                    Dim Pilot As PilotType
-                    Dim sWhazzupRow As String = Splitter(Ctr)
-                    Pilot = SplitNetworkData(sWhazzupRow, NetworkType)
-                    ' Callsigns must be unique within one file, because Hashtable.Add throws on a
-                    ' duplicate key.
-                    If Pilot.callsign <> "" Then aryPilot.Add(Pilot.callsign, Pilot)
-                End If
-            Next
-            LastUpdate = ServerFileDate
-        End If
-        Busy = False
+                ' Rows are split on CR, or on LF if there is no CR. With CRLF endings a leading LF
+                ' stays on each row and is removed by the Trim calls later.
+                Dim Splitter() As String = sWhazzup.Split(Chr(13))
+                If Splitter.Count = 1 Then Splitter = sWhazzup.Split(Chr(10))
+                For Ctr As Integer = 0 To Splitter.Count - 1
+                    If Splitter(Ctr) <> "" Then
+                        Dim Pilot As PilotType
+                        Dim sWhazzupRow As String = Splitter(Ctr)
+                        Pilot = SplitNetworkData(sWhazzupRow, NetworkType)
+                        ' Callsigns must be unique within one file, because Hashtable.Add throws on a
+                        ' duplicate key.
+                        If Pilot.callsign <> "" Then aryPilot.Add(Pilot.callsign, Pilot)
+                    End If
+                Next
+                LastUpdate = ServerFileDate
+            End If
+        Finally
+            Busy = False
+        End Try
     End Sub
     ''' <summary>
     ''' ParseData must have built the table first. An unknown callsign returns a record with every
@@ -222,9 +225,9 @@ Public Class OnlineNetworkInterface
                 Pilot.spd = separator(8).Trim 'Ground Speed
                 Pilot.fpac = separator(9).Trim 'Planned Aircraft
                 ' With a slash the field needs at least three parts. "A/B738/C-DW" gives aircraft
-                ' "B738", wake "C" and RVSM. Without a slash, aircraft, wake and RVSMapproved stay
-                ' Nothing.
-                If separator(9).IndexOf("/") >= 0 Then
+                ' "B738", wake "C" and RVSM. With fewer than three parts, aircraft, wake and
+                ' RVSMapproved stay Nothing.
+                If separator(9).Split("/").Length >= 3 Then
                     Dim sep2 As String() = separator(9).Split("/")
                     Pilot.aircraft = sep2(1).Trim ' Aircraft
                     Pilot.wake = sep2(2).Substring(0, 1) ' Wake
