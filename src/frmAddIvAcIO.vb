@@ -81,8 +81,8 @@ Public Class frmAddIvAcIO
         ' Double-click adds just the clicked flight, and only when no flight is already ticked.
         If lvwIO.CheckedItems.Count < 1 Then
             Dim lp As Point = lvwIO.PointToClient(Cursor.Position)
-            If Not IsNothing(lp) Then
-                Dim lvi As ListViewItem = lvwIO.GetItemAt(lp.X, lp.Y)
+            Dim lvi As ListViewItem = lvwIO.GetItemAt(lp.X, lp.Y)
+            If Not IsNothing(lvi) Then
                 lvi.Checked = True
             End If
             ' btnOK's DialogResult is OK, so this fills ItemsToAdd and closes the dialog.
