@@ -368,13 +368,17 @@ Partial Public Class frmEditStrip
                 ' LoadStripData), so the offset is taken off again when drawing onto the strip's
                 ' Graphics.
                 rec.Y = pic.Top - pbstripDelta
-                grx.DrawImage(New Bitmap(symb.Image), symb.Left, symb.Top - pbstripDelta, symb.Width, symb.Height)
+                Using bmp As New Bitmap(symb.Image)
+                    grx.DrawImage(bmp, symb.Left, symb.Top - pbstripDelta, symb.Width, symb.Height)
+                End Using
                 If pic.WithCircle Then
                     Dim rec2 = rec
                     ' The ellipse is grown by an eighth of the width and a twelfth of the height
                     ' on each side. For example, 80x24 grows by 10 and 2, giving 100x28.
                     rec2.Inflate(rec.Width \ 8, rec.Height \ 12)
-                    grx.DrawEllipse(New Pen(pic.ForeColor, 2), rec2)
+                    Using pn As New Pen(pic.ForeColor, 2)
+                        grx.DrawEllipse(pn, rec2)
+                    End Using
                 End If
                 If pic.WithCheckMark Then
                     ' Line width grows slowly with height: 24 px gives 24\35+2 = 2, and 70 px
@@ -384,23 +388,31 @@ Partial Public Class frmEditStrip
                     ' the top-right corner down to (right - h/4, top + h/2), and the short stroke
                     ' runs into the same point from (right - h/3, top + h/6). For h = 24 this is
                     ' (right-6, top+12) and (right-8, top+4).
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left + pic.Width, pic.Top - pbstripDelta, pic.Left + pic.Width - rec.Height \ 4, rec.Height \ 2 + pic.Top - pbstripDelta)
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left + pic.Width - rec.Height \ 3, pic.Top - pbstripDelta + rec.Height \ 6, pic.Left + pic.Width - rec.Height \ 4, rec.Height \ 2 + pic.Top - pbstripDelta)
+                    Using pn As New Pen(pic.ForeColor, iThickness)
+                        grx.DrawLine(pn, pic.Left + pic.Width, pic.Top - pbstripDelta, pic.Left + pic.Width - rec.Height \ 4, rec.Height \ 2 + pic.Top - pbstripDelta)
+                        grx.DrawLine(pn, pic.Left + pic.Width - rec.Height \ 3, pic.Top - pbstripDelta + rec.Height \ 6, pic.Left + pic.Width - rec.Height \ 4, rec.Height \ 2 + pic.Top - pbstripDelta)
+                    End Using
                 End If
                 If pic.WithStrikeout Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left, pic.Top - pbstripDelta + pic.Height \ 2, pic.Left + pic.Width, pic.Top - pbstripDelta + pic.Height \ 2)
+                    Using pn As New Pen(pic.ForeColor, iThickness)
+                        grx.DrawLine(pn, pic.Left, pic.Top - pbstripDelta + pic.Height \ 2, pic.Left + pic.Width, pic.Top - pbstripDelta + pic.Height \ 2)
+                    End Using
                 End If
                 If pic.WithDiagonalStrikeout Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
                     ' Runs from the bottom-left to the top-right corner. The cross draws this same
                     ' line plus the opposite diagonal.
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left, pic.Top - pbstripDelta + pic.Height, pic.Left + pic.Width, pic.Top - pbstripDelta)
+                    Using pn As New Pen(pic.ForeColor, iThickness)
+                        grx.DrawLine(pn, pic.Left, pic.Top - pbstripDelta + pic.Height, pic.Left + pic.Width, pic.Top - pbstripDelta)
+                    End Using
                 End If
                 If pic.WithCross Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left, pic.Top - pbstripDelta + pic.Height, pic.Left + pic.Width, pic.Top - pbstripDelta)
-                    grx.DrawLine(New Pen(pic.ForeColor, iThickness), pic.Left + pic.Width, pic.Top - pbstripDelta + pic.Height, pic.Left, pic.Top - pbstripDelta)
+                    Using pn As New Pen(pic.ForeColor, iThickness)
+                        grx.DrawLine(pn, pic.Left, pic.Top - pbstripDelta + pic.Height, pic.Left + pic.Width, pic.Top - pbstripDelta)
+                        grx.DrawLine(pn, pic.Left + pic.Width, pic.Top - pbstripDelta + pic.Height, pic.Left, pic.Top - pbstripDelta)
+                    End Using
                 End If
             End If
         Next
@@ -415,30 +427,42 @@ Partial Public Class frmEditStrip
                 grx.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
                 grx.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
                 grx.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
-                grx.DrawString(lbl.Text, lbl.Font, New SolidBrush(lbl.ForeColor), rec.X, rec.Y)
+                Using br As New SolidBrush(lbl.ForeColor)
+                    grx.DrawString(lbl.Text, lbl.Font, br, rec.X, rec.Y)
+                End Using
 
                 If lbl.WithCircle Then
                     Dim rec2 = rec
                     rec2.Inflate(rec.Width \ 8, rec.Height \ 12)
-                    grx.DrawEllipse(New Pen(lbl.ForeColor, 2), rec2)
+                    Using pn As New Pen(lbl.ForeColor, 2)
+                        grx.DrawEllipse(pn, rec2)
+                    End Using
                 End If
                 If lbl.WithCheckMark Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left + lbl.Width, lbl.Top - pbstripDelta, lbl.Left + lbl.Width - rec.Height \ 4, rec.Height \ 2 + lbl.Top - pbstripDelta)
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left + lbl.Width - rec.Height \ 3, lbl.Top - pbstripDelta + rec.Height \ 6, lbl.Left + lbl.Width - rec.Height \ 4, rec.Height \ 2 + lbl.Top - pbstripDelta)
+                    Using pn As New Pen(lbl.ForeColor, iThickness)
+                        grx.DrawLine(pn, lbl.Left + lbl.Width, lbl.Top - pbstripDelta, lbl.Left + lbl.Width - rec.Height \ 4, rec.Height \ 2 + lbl.Top - pbstripDelta)
+                        grx.DrawLine(pn, lbl.Left + lbl.Width - rec.Height \ 3, lbl.Top - pbstripDelta + rec.Height \ 6, lbl.Left + lbl.Width - rec.Height \ 4, rec.Height \ 2 + lbl.Top - pbstripDelta)
+                    End Using
                 End If
                 If lbl.WithStrikeout Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height \ 2, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height \ 2)
+                    Using pn As New Pen(lbl.ForeColor, iThickness)
+                        grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height \ 2, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height \ 2)
+                    End Using
                 End If
                 If lbl.WithDiagonalStrikeout Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+                    Using pn As New Pen(lbl.ForeColor, iThickness)
+                        grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+                    End Using
                 End If
                 If lbl.WithCross Then
                     Dim iThickness As Integer = rec.Height \ 35 + 2
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
-                    grx.DrawLine(New Pen(lbl.ForeColor, iThickness), lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height, lbl.Left, lbl.Top - pbstripDelta)
+                    Using pn As New Pen(lbl.ForeColor, iThickness)
+                        grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+                        grx.DrawLine(pn, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height, lbl.Left, lbl.Top - pbstripDelta)
+                    End Using
                 End If
             End If
         Next
