@@ -144,7 +144,10 @@ Partial Public Class frmEditStrip
                     Dim tRec = txtRec
                     ' draw components in correct sequence: 
                     ' from the botton up, from left to right
-                    stripGraphics.DrawString(sStripComponents(4), sMyFont, New SolidBrush(color.FromArgb(Val(sAttributesArray(0)))), txtRec.X, txtRec.Y)
+                    Using txtBrush As New SolidBrush(color.FromArgb(Val(sAttributesArray(0))))
+                        stripGraphics.DrawString(String.Join("|", sStripComponents, 4, sStripComponents.Length - 4), sMyFont, txtBrush, txtRec.X, txtRec.Y)
+                    End Using
+                    sMyFont.Dispose()
                     ' Slot order matches SaveStripData: 0 colour, 1 circle, 2 check mark, 3
                     ' strikeout, 4 diagonal, 5 cross. Any non-zero flag draws its mark.
                     If Val(sAttributesArray(1)) Then
@@ -152,7 +155,9 @@ Partial Public Class frmEditStrip
                         ' The circle grows by width\8 on the left and right and by height\12 on
                         ' the top and bottom, so an 80 x 24 rectangle becomes 100 x 28.
                         cRec.Inflate(txtRec.Width \ 8, txtRec.Height \ 12)
-                        stripGraphics.DrawEllipse(New Pen(Color.FromArgb(Val(sAttributesArray(0))), 2.0F), cRec)
+                        Using circlePen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), 2.0F)
+                            stripGraphics.DrawEllipse(circlePen, cRec)
+                        End Using
                     End If
                     If Val(sAttributesArray(2)) Then
                         ' Pen width grows with element height: 24 px gives 24\35+2 = 2, and 70 px
@@ -162,23 +167,31 @@ Partial Public Class frmEditStrip
                         ' h\4, middle), and a short one runs from (right - h\3, top + h\6) to that
                         ' same point. With h = 24 these go from (right, top) to (right-6, top+12)
                         ' and from (right-8, top+4) to (right-6, top+12).
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left + txtRec.Width, txtRec.Top, txtRec.Left + txtRec.Width - txtRec.Height \ 4, txtRec.Height \ 2 + txtRec.Top)
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left + txtRec.Width - txtRec.Height \ 3, txtRec.Top + txtRec.Height \ 6, txtRec.Left + txtRec.Width - txtRec.Height \ 4, txtRec.Height \ 2 + txtRec.Top)
+                        Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                            stripGraphics.DrawLine(markPen, txtRec.Left + txtRec.Width, txtRec.Top, txtRec.Left + txtRec.Width - txtRec.Height \ 4, txtRec.Height \ 2 + txtRec.Top)
+                            stripGraphics.DrawLine(markPen, txtRec.Left + txtRec.Width - txtRec.Height \ 3, txtRec.Top + txtRec.Height \ 6, txtRec.Left + txtRec.Width - txtRec.Height \ 4, txtRec.Height \ 2 + txtRec.Top)
+                        End Using
                     End If
                     If Val(sAttributesArray(3)) Then
                         Dim xs As Integer = tRec.Height \ 35 + 2
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left, txtRec.Top + txtRec.Height \ 2, txtRec.Left + txtRec.Width, txtRec.Top + txtRec.Height \ 2)
+                        Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                            stripGraphics.DrawLine(markPen, txtRec.Left, txtRec.Top + txtRec.Height \ 2, txtRec.Left + txtRec.Width, txtRec.Top + txtRec.Height \ 2)
+                        End Using
                     End If
                     If Val(sAttributesArray(4)) Then
                         Dim xs As Integer = tRec.Height \ 35 + 2
                         ' Diagonal strikeout runs from bottom-left to top-right, and the cross
                         ' below adds the opposite diagonal.
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left, txtRec.Top + txtRec.Height, txtRec.Left + txtRec.Width, txtRec.Top)
+                        Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                            stripGraphics.DrawLine(markPen, txtRec.Left, txtRec.Top + txtRec.Height, txtRec.Left + txtRec.Width, txtRec.Top)
+                        End Using
                     End If
                     If Val(sAttributesArray(5)) Then
                         Dim xs As Integer = tRec.Height \ 35 + 2
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left, txtRec.Top + txtRec.Height, txtRec.Left + txtRec.Width, txtRec.Top)
-                        stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), txtRec.Left + txtRec.Width, txtRec.Top + txtRec.Height, txtRec.Left, txtRec.Top)
+                        Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                            stripGraphics.DrawLine(markPen, txtRec.Left, txtRec.Top + txtRec.Height, txtRec.Left + txtRec.Width, txtRec.Top)
+                            stripGraphics.DrawLine(markPen, txtRec.Left + txtRec.Width, txtRec.Top + txtRec.Height, txtRec.Left, txtRec.Top)
+                        End Using
                     End If
                 Case Else ' no case.. do not know if it is worth periodically extend the strip vocabulary
                     ' IMG and IMGDATA are handled here, and any other keyword is skipped without
@@ -196,6 +209,7 @@ Partial Public Class frmEditStrip
                         If FileExists(ImageToLoad) = True Then
                             Dim myImage As Image = Image.FromFile(ImageToLoad)
                             stripGraphics.DrawImage(myImage, TargetPoint.X, TargetPoint.Y, TargetWidth, TargetHeight)
+                            myImage.Dispose()
                             myImage = Nothing
                         End If
                         ' Records without an attribute group draw the image only.
@@ -209,25 +223,35 @@ Partial Public Class frmEditStrip
                             If Val(sAttributesArray(1)) Then
                                 Dim cRec As Rectangle = tRec
                                 cRec.Inflate(imgRec.Width \ 8, imgRec.Height \ 12)
-                                stripGraphics.DrawEllipse(New Pen(Color.FromArgb(Val(sAttributesArray(0))), 2.0F), cRec)
+                                Using circlePen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), 2.0F)
+                                    stripGraphics.DrawEllipse(circlePen, cRec)
+                                End Using
                             End If
                             If Val(sAttributesArray(2)) Then
                                 Dim xs As Integer = imgRec.Height \ 35 + 2
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left + imgRec.Width, imgRec.Top, imgRec.Left + imgRec.Width - imgRec.Height \ 4, imgRec.Height \ 2 + imgRec.Top)
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left + imgRec.Width - imgRec.Height \ 3, imgRec.Top + imgRec.Height \ 6, imgRec.Left + imgRec.Width - imgRec.Height \ 4, imgRec.Height \ 2 + imgRec.Top)
+                                Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left + imgRec.Width, imgRec.Top, imgRec.Left + imgRec.Width - imgRec.Height \ 4, imgRec.Height \ 2 + imgRec.Top)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left + imgRec.Width - imgRec.Height \ 3, imgRec.Top + imgRec.Height \ 6, imgRec.Left + imgRec.Width - imgRec.Height \ 4, imgRec.Height \ 2 + imgRec.Top)
+                                End Using
                             End If
                             If Val(sAttributesArray(3)) Then
                                 Dim xs As Integer = imgRec.Height \ 35 + 2
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left, imgRec.Top + imgRec.Height \ 2, imgRec.Left + imgRec.Width, imgRec.Top + imgRec.Height \ 2)
+                                Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left, imgRec.Top + imgRec.Height \ 2, imgRec.Left + imgRec.Width, imgRec.Top + imgRec.Height \ 2)
+                                End Using
                             End If
                             If Val(sAttributesArray(4)) Then
                                 Dim xs As Integer = imgRec.Height \ 35 + 2
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left, imgRec.Top + imgRec.Height, imgRec.Left + imgRec.Width, imgRec.Top)
+                                Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left, imgRec.Top + imgRec.Height, imgRec.Left + imgRec.Width, imgRec.Top)
+                                End Using
                             End If
                             If Val(sAttributesArray(5)) Then
                                 Dim xs As Integer = imgRec.Height \ 35 + 2
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left, imgRec.Top + imgRec.Height, imgRec.Left + imgRec.Width, imgRec.Top)
-                                stripGraphics.DrawLine(New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs), imgRec.Left + imgRec.Width, imgRec.Top + imgRec.Height, imgRec.Left, imgRec.Top)
+                                Using markPen As New Pen(Color.FromArgb(Val(sAttributesArray(0))), xs)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left, imgRec.Top + imgRec.Height, imgRec.Left + imgRec.Width, imgRec.Top)
+                                    stripGraphics.DrawLine(markPen, imgRec.Left + imgRec.Width, imgRec.Top + imgRec.Height, imgRec.Left, imgRec.Top)
+                                End Using
                             End If
                         End If
                     End If
