@@ -26,12 +26,15 @@ Public Class frmFL
     End Sub
 
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim gPath As Drawing2D.GraphicsPath = FormShape()
+        Using gPath As Drawing2D.GraphicsPath = FormShape(), BorderPen As New Pen(Color.Black, 2)
 
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), gPath)
-        ' Clipping the window to the path gives the borderless popup its rounded corners. It is
-        ' redone on every paint and resize.
-        Region = New Region(gPath)
+            e.Graphics.DrawPath(BorderPen, gPath)
+            ' Clipping the window to the path gives the borderless popup its rounded corners. It is
+            ' redone on every paint and resize.
+            Dim OldRegion As Region = Region
+            Region = New Region(gPath)
+            If OldRegion IsNot Nothing Then OldRegion.Dispose()
+        End Using
     End Sub
 
     Private ReadOnly Property FormShape() As Drawing2D.GraphicsPath
@@ -74,8 +77,12 @@ Public Class frmFL
     End Sub
 
     Private Sub MainForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        Me.CreateGraphics.DrawPath(New Pen(Color.Black, 2), FormShape())
-        Me.Region = New Region(FormShape())
+        Using g As Graphics = Me.CreateGraphics, BorderPen As New Pen(Color.Black, 2), gPath As Drawing2D.GraphicsPath = FormShape()
+            g.DrawPath(BorderPen, gPath)
+            Dim OldRegion As Region = Me.Region
+            Me.Region = New Region(gPath)
+            If OldRegion IsNot Nothing Then OldRegion.Dispose()
+        End Using
     End Sub
 
     Private Sub frmFL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -122,6 +129,9 @@ Public Class frmFL
 
                 If Buttons.Tag = "FL" Then
                     Me.Controls.RemoveAt(RowCount)
+                    Dim ButtonFont As Font = Buttons.Font
+                    Buttons.Dispose()
+                    ButtonFont.Dispose()
                 End If
             End If
         Next
