@@ -309,7 +309,7 @@ Partial Class frmGeneralSettings
         Me.nrMacroIvAcPort.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.nrMacroIvAcPort.ForeColor = System.Drawing.Color.Blue
         Me.nrMacroIvAcPort.Location = New System.Drawing.Point(672, 174)
-        Me.nrMacroIvAcPort.Maximum = New Decimal(New Integer() {65536, 0, 0, 0})
+        Me.nrMacroIvAcPort.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nrMacroIvAcPort.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.nrMacroIvAcPort.Name = "nrMacroIvAcPort"
         Me.nrMacroIvAcPort.Size = New System.Drawing.Size(87, 29)
