@@ -331,10 +331,13 @@ Public Class frmGeneralSettings
         gp.AddLine(Me.Width - iRadius, Me.Height, iRadius, Me.Height)
         gp.AddArc(New Rectangle(0, Me.Height - iRadius, iRadius, iRadius), 90, 90)
         gp.CloseFigure()
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), gp)
+        Using borderPen As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(borderPen, gp)
+        End Using
         ' Region is rebuilt from the same path on every paint, so the window is clipped to the
         ' 4-pixel rounded outline that was just drawn.
         Me.Region = New System.Drawing.Region(gp)
+        gp.Dispose()
 
     End Sub
 
@@ -350,6 +353,7 @@ Public Class frmGeneralSettings
         gg = Me.CreateGraphics
 
         gg.DrawRectangle(Pens.DarkBlue, r)
+        gg.Dispose()
 
     End Sub
 
