@@ -133,6 +133,10 @@ Partial Public Class frmLayoutTemplate
         ' The bay label preview follows the stored label height.
         lblBay.Height = nrLblHeight.Value
 
+        Dim fDefLabel As New Font("Tahoma", 10)
+        Dim sDefLabelFont As String = FontToString(fDefLabel)
+        fDefLabel.Dispose()
+
         For kHolder = 0 To nrHolders.Value - 1
 
             BaysPerHolders(kHolder) = INI.ReadInteger("Holder." & kHolder.ToString, "BAYxHolder", 1)
@@ -143,7 +147,7 @@ Partial Public Class frmLayoutTemplate
                 BayMaxStrips(nBay) = INI.ReadInteger("Holder." & kHolder.ToString, "BayMaxStrips." & kBay.ToString, "8")
                 BayLabelsBackColor(nBay) = INI.ReadInteger("Holder." & kHolder.ToString, "LabelBackColor." & kBay.ToString, Color.Red.ToArgb)
                 BayLabelsForeColor(nBay) = INI.ReadInteger("Holder." & kHolder.ToString, "LabelForeColor." & kBay.ToString, Color.White.ToArgb)
-                BayLabelsFont(nBay) = INI.ReadString("Holder." & kHolder.ToString, "LabelFont." & kBay.ToString, FontToString(New Font("Tahoma", 10)))
+                BayLabelsFont(nBay) = INI.ReadString("Holder." & kHolder.ToString, "LabelFont." & kBay.ToString, sDefLabelFont)
             Next
         Next
 
