@@ -213,7 +213,7 @@ Partial Public Class frmLayoutTemplate
 
         With lblInfoOp
             .Left = 20
-            .Width = btnNo.Left - lblInfoHover.Left
+            .Width = btnNo.Left - .Left
             .Top = btnYes.Top
             .Visible = False
         End With
@@ -254,9 +254,12 @@ Partial Public Class frmLayoutTemplate
         p.AddLine(Width - d, Height, d, Height)
         p.AddArc(New Rectangle(0, Height - d, d, d), 90, 90)
         p.CloseFigure()
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), p)
+        Using pen As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(pen, p)
+        End Using
         ' The region follows the rounded outline with radius 4, clipping the corners outside it.
         Region = New Region(p)
+        p.Dispose()
     End Sub
 
     Private Sub frmLayoutTemplate_Resize(sender As Object, e As EventArgs) Handles Me.Resize
@@ -269,6 +272,7 @@ Partial Public Class frmLayoutTemplate
         r = New Rectangle(0, 0, ClientSize.Width - 1, ClientSize.Height - 1)
         g = CreateGraphics()
         g.DrawRectangle(System.Drawing.Pens.DarkBlue, r)
+        g.Dispose()
     End Sub
 
     Private Sub btnCtrlClose_Click(sender As Object, e As EventArgs) Handles btnCtrlClose.Click
@@ -566,6 +570,12 @@ Partial Public Class frmLayoutTemplate
 
         ' Clearing comes before the holder check, so no bays from the previous holder remain when
         ' none is selected.
+        For k As Integer = pnlHolder.Controls.Count - 1 To 0 Step -1
+            Dim oldCtrl As Control = pnlHolder.Controls(k)
+            Dim oldFont As Font = oldCtrl.Font
+            oldCtrl.Dispose()
+            If oldFont IsNot pnlHolder.Font Then oldFont.Dispose()
+        Next
         pnlHolder.Controls.Clear()
 
         Dim iholder As Integer = cboHolderId.SelectedIndex
