@@ -73,10 +73,13 @@ Partial Public Class frmLayoutTemplate
 
             If TypeOf (c) Is Panel Then
                 pnlPreview.Controls.RemoveAt(i)
+                c.Dispose()
             ElseIf TypeOf (c) Is RadioButton Then
                 pnlPreview.Controls.RemoveAt(i)
+                c.Dispose()
             ElseIf TypeOf (c) Is PictureBox Then
                 pnlPreview.Controls.RemoveAt(i)
+                c.Dispose()
             End If
 
         Next
@@ -199,6 +202,9 @@ Partial Public Class frmLayoutTemplate
     Private Sub nrHolders_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nrHolders.ValueChanged
 
         ' Rebuilds all holder buttons from scratch whenever the count changes.
+        For i As Integer = pnlHoldersButton.Controls.Count - 1 To 0 Step -1
+            pnlHoldersButton.Controls(i).Dispose()
+        Next
         pnlHoldersButton.Controls.Clear()
         pnlHoldersButton.Height = 40
 
