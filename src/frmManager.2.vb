@@ -54,7 +54,9 @@ Partial Public Class frmManager
         graphPath.CloseFigure() ' Left edge 
 
         'Draw the rounded rectangle.
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), graphPath)
+        Using borderPen As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(borderPen, graphPath)
+        End Using
 
         'Set the form's Region to the rounded rectangle.
         Me.Region = New Region(graphPath)
