@@ -21,10 +21,10 @@ Partial Public Class frmManager
         ' AutoScrollPosition.Y is negative once the holder is scrolled, so adding its size turns
         ' the client Y into a content Y.
         If flpNew.AutoScrollPosition.Y < 0 Then nNewY = nNewY + Math.Abs(flpNew.AutoScrollPosition.Y)
-        ' Each strip takes stripH plus 2 pixels of height here, e.g. stripH 40 and Y 130 give 130
-        ' \ 42 = index 3. This pitch must stay in step with the Height and Padding set in
+        ' Each strip takes stripH pixels of height here, e.g. stripH 40 and Y 130 give 130
+        ' \ 40 = index 3. This pitch must stay in step with the Height and Margin set in
         ' NewStrip.
-        nNewIndex = nNewY \ (2 + StripManager.stripH)
+        nNewIndex = nNewY \ StripManager.stripH
         ' A drop below the last strip appends it at the end.
         If nNewIndex > flpNew.Controls.Count Then nNewIndex = flpNew.Controls.Count
 
@@ -272,6 +272,7 @@ Partial Public Class frmManager
 
             If x <> DialogResult.OK Then
 
+                frmRequest.Dispose()
                 ResumeTimer()
                 Return newStrip
             End If
@@ -349,7 +350,10 @@ Partial Public Class frmManager
                                            destRect.Height / 2,
                                            System.Drawing.FontStyle.Bold, GraphicsUnit.Pixel)
             ' Only the font family is used later, since the path sets its own size.
-            If Not sender.Parent Is Nothing Then myFont = sender.Parent.Font
+            If Not sender.Parent Is Nothing Then
+                myFont.Dispose()
+                myFont = sender.Parent.Font
+            End If
             Dim originalBc As Color = sender.MagnifyBackcolor
             Dim originalFc As Color = sender.MagnifyForecolor
             ' MagnifyOpacity is a percentage turned into alpha, e.g. 50 gives 128.
@@ -379,8 +383,10 @@ Partial Public Class frmManager
             Dim backBrush As New SolidBrush(originalBc)
 
             g.SmoothingMode = SmoothingMode.AntiAlias
-            g.FillPath(New SolidBrush(originalFc), path)
-            g.DrawPath(New Pen(originalFc), path)
+            Using foreBrush As New SolidBrush(originalFc), forePen As New Pen(originalFc)
+                g.FillPath(foreBrush, path)
+                g.DrawPath(forePen, path)
+            End Using
 
 
             ' Clean up.
@@ -388,6 +394,9 @@ Partial Public Class frmManager
 
             path.Dispose()
             format.Dispose()
+            redBrush.Dispose()
+            backBrush.Dispose()
+            If sender.Parent Is Nothing Then myFont.Dispose()
             g.Dispose()
         End Using
 
@@ -408,6 +417,7 @@ Partial Public Class frmManager
         gr.DrawImageUnscaled(sysCur, halfWidth, halfHeight)
         Me.moveCursor = New Cursor(baseImage.GetHicon())
         gr.Dispose()
+        sysCur.Dispose()
         baseImage.Dispose()
 
     End Sub
