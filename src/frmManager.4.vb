@@ -121,6 +121,9 @@ Partial Public Class frmManager
             ' READ THIS DATAROW
             sLine = sArray(iLen)
 
+            ' On a data refresh the text and image rows come from the existing data file below
+            If bRefreshOnlyData AndAlso (sLine.StartsWith("TXT|") Or sLine.StartsWith("IMG|")) Then Continue For
+
             ' BREAK INTO COLUMNS
             Dim rowData() As String = sLine.Split("|"c)
 
