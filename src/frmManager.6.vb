@@ -267,6 +267,7 @@ Partial Public Class frmManager
 
         Me.Visible = True
 
+        If aBgFile <> "" AndAlso Not (nBgImage Is Nothing) Then nBgImage.Dispose()
         aBgFile = ""
         If File.Exists(sSessionPath & Path.DirectorySeparatorChar & "background." & sImageFormat) Then
             aBgFile = sSessionPath & Path.DirectorySeparatorChar & "background." & sImageFormat
@@ -282,7 +283,7 @@ Partial Public Class frmManager
         If aBgFile <> "" Then
             nBgImage = Image.FromFile(aBgFile)
             Me.BackgroundImageLayout = ImageLayout.Stretch
-            Me.BackgroundImage = ResizeImage(nBgImage, New Size(Me.Size.Height + 5, Me.Size.Height + 5), False)
+            Me.BackgroundImage = ResizeImage(nBgImage, New Size(Me.Size.Width + 5, Me.Size.Height + 5), False)
             lvwBackground = ResizeImage(nBgImage, lvwLines.Size, False)
             lvwLines.BackgroundImage = lvwBackground
             lvwLines.BackgroundImageTiled = True
