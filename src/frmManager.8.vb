@@ -298,6 +298,7 @@ Partial Public Class frmManager
         ' Cancelling falls back to instance 0; otherwise the process ID shown in lblPID is used.
         Select Case myform.ShowDialog
             Case Is = Windows.Forms.DialogResult.Cancel
+                myform.Dispose()
                 If chkIvAc Then
                     IvAc.SelectedInstance = 0
                 ElseIf chkEuroScope Then
