@@ -61,11 +61,15 @@ Public Class frmRequestCallsign
         m_GraphPath.AddLine(Me.Width - m_Radius, Me.Height, m_Radius, Me.Height)
         m_GraphPath.AddArc(New Rectangle(0, Me.Height - m_Radius, m_Radius, m_Radius), 90, 90)
         m_GraphPath.CloseFigure()
-        Dim mPto = New Pen(Color.Black, 2)
-        e.Graphics.DrawPath(mPto, m_GraphPath)
+        Using mPto = New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(mPto, m_GraphPath)
+        End Using
         ' The region clips the form to the rounded path, and it is rebuilt on every paint from the
         ' current size.
+        Dim oldRegion = Me.Region
         Me.Region = New Region(m_GraphPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        m_GraphPath.Dispose()
     End Sub
     Private _WhichImage As String
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtName.KeyDown
@@ -166,10 +170,13 @@ Public Class frmRequestCallsign
         Dim moThumbnailBitmap As Bitmap
         Try
             moThumbnailBitmap = New Bitmap(IL.ImageSize.Width, IL.ImageSize.Height)
-            Using stream As New System.IO.FileStream(ImageFileName, System.IO.FileMode.Open)
+            Using stream As New System.IO.FileStream(ImageFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
                 PB.BackColor = Color.White
                 PB.Image = Bitmap.FromStream(stream)
                 PB.DrawToBitmap(moThumbnailBitmap, PB.ClientRectangle)
+                Dim loadedImage = PB.Image
+                PB.Image = Nothing
+                loadedImage.Dispose()
             End Using
             Return moThumbnailBitmap
         Catch ex As Exception
