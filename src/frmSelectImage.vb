@@ -54,9 +54,14 @@ Public Class frmSelectImage
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim gp As GraphicsPath = FormShape
 
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), gp)
+        Using p As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(p, gp)
+        End Using
         ' Clipping the window to the rounded path hides the square corners of the borderless form.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(gp)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        gp.Dispose()
     End Sub
 
     Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -97,7 +102,9 @@ Public Class frmSelectImage
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
         ' The result is relative to the folder in Me.Tag. For example, root gives "Cloud.png", and
         ' the subfolder "Wx" gives "Wx\Cloud.png".
-        _WhichImage = sCurrentFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & ListView1.FocusedItem.Tag
+        If ListView1.FocusedItem IsNot Nothing Then
+            _WhichImage = sCurrentFolder & IIf(sCurrentFolder = "", "", IO.Path.DirectorySeparatorChar) & ListView1.FocusedItem.Tag
+        End If
     End Sub
 
 #End Region
@@ -112,8 +119,9 @@ Public Class frmSelectImage
         Try
 
             Dim newBitmap As Bitmap = New Bitmap(IL.ImageSize.Width, IL.ImageSize.Height)
-            Using filestream As New System.IO.FileStream(ImageFileName, IO.FileMode.Open)
+            Using filestream As New System.IO.FileStream(ImageFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 oPictureBox.BackColor = Color.White
+                If oPictureBox.Image IsNot Nothing Then oPictureBox.Image.Dispose()
                 oPictureBox.Image = System.Drawing.Image.FromStream(filestream)
                 ' Drawing happens inside Using because an image from FromStream needs its stream
                 ' open.
@@ -269,10 +277,15 @@ Public Class frmSelectImage
     End Sub
 
     Private Sub MainForm_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
-        Dim g As Graphics = Me.CreateGraphics
-        g.DrawPath(New Pen(Color.Black, 2), Me.FormShape)
+        Using g As Graphics = Me.CreateGraphics, p As New Pen(Color.Black, 2), gpDraw As GraphicsPath = Me.FormShape
+            g.DrawPath(p, gpDraw)
+        End Using
         ' The Region is rebuilt on every resize so the rounded shape follows the new size.
-        Me.Region = New Region(Me.FormShape)
+        Using gpRegion As GraphicsPath = Me.FormShape
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(gpRegion)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
 
 
