@@ -20,6 +20,7 @@ Public Class frmStripPainter
     Private m_CurrentForeColor As Color = Color.Black
     Private m_CurrentFillColor As Color = Color.White
     Private m_NewDrawable As Drawable
+    Private m_BackgroundImage As DrawableImage
     Private m_SelectedToolButton As ToolStripButton
     Private m_FirstLineThicknessImage As Integer
     Private m_FirstLineColorImage As Integer
@@ -138,9 +139,14 @@ Public Class frmStripPainter
         myPath.AddLine(Me.Width - iWidth, Me.Height, iWidth, Me.Height)
         myPath.AddArc(New Rectangle(0, Me.Height - iWidth, iWidth, iWidth), 90, 90)
         myPath.CloseFigure()
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), myPath)
+        Using myPen As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(myPen, myPath)
+        End Using
 
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(myPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        myPath.Dispose()
 
     End Sub
     Private Sub btnCtrlMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCtrlMinimize.Click
@@ -168,13 +174,17 @@ Public Class frmStripPainter
         ' pixels.
         picCanvas.Size = bmp.Size
         m_Picture = New DrawablePicture(Me.BackColor)
-        m_Picture.Draw(picCanvas.CreateGraphics)
+        Using canvasGr As Graphics = picCanvas.CreateGraphics
+            m_Picture.Draw(canvasGr)
+        End Using
         ' Add the background image.
         m_NewDrawable = New DrawableImage(0, 0, bmp.Width, bmp.Height)
         m_Picture.Add(m_NewDrawable)
         Dim img As DrawableImage = DirectCast(m_NewDrawable, DrawableImage)
         img.Picture = StripManager.ResizeImage(bmp, bmp.Size, True)
         bmp.Dispose()
+        m_BackgroundImage = img
+        m_NewDrawable = Nothing
 
         picCanvas.Invalidate()
     End Sub
@@ -193,9 +203,9 @@ Public Class frmStripPainter
 
     Private Sub mnuOptSetBackColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBackColor.Click
         If dlgBackColor.ShowDialog() = DialogResult.OK Then
-            ' This relies on index 0 still being the background image. Otherwise the DirectCast
-            ' throws.
-            Dim drawer As Drawable = m_Picture.Drawables(0)
+            ' This uses the background image kept by EditStrip, wherever it sits in the drawing
+            ' order.
+            Dim drawer As Drawable = m_BackgroundImage
             Dim img As DrawableImage = DirectCast(drawer, DrawableImage)
             ' The clear is written into the background bitmap itself, so it is kept when saving.
             Using gr As Graphics = Graphics.FromImage(img.Picture)
@@ -267,6 +277,7 @@ Public Class frmStripPainter
         If m_Picture.SelectedDrawable IsNot Nothing Then
             m_Picture.SelectedDrawable.LineWidth = m_CurrentLineWidth
             picCanvas.Invalidate()
+            bImageToSave = True
         End If
 
         btnLineThick1.Checked = (btnLineThick1.Name = thick_button.Name)
@@ -432,7 +443,7 @@ Public Class frmStripPainter
         picCanvas.Invalidate()
 
         ' Get the Drawable's bounds.
-        Dim rect As Rectangle = m_Picture.Drawables(0).GetBounds()
+        Dim rect As New Rectangle(0, 0, picCanvas.Width, picCanvas.Height)
 
         ' Make a bitmap to display the region.
         Dim bm As New Bitmap(rect.Width, rect.Height)
@@ -445,6 +456,7 @@ Public Class frmStripPainter
         Dim sOutputFilename As String = sSourceStripFilename
         ' The source file is always overwritten in PNG format, whatever its extension.
         bm.Save(sOutputFilename, Imaging.ImageFormat.Png)
+        bm.Dispose()
         bImageToSave = False
     End Sub
    
