@@ -363,7 +363,7 @@ Partial Class frmStripSetup
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
         Me.BackColor = System.Drawing.Color.White
-        Me.CancelButton = Me.btnOK
+        Me.CancelButton = Me.btnCancel
         Me.ClientSize = New System.Drawing.Size(640, 480)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnExternalPainter)
