@@ -41,9 +41,14 @@ Public Class frmStripsSetsManager
     ''' The region is rebuilt on each paint so the clip follows the current size.
     ''' </summary>
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
-        Dim formGraphics As System.Drawing.Drawing2D.GraphicsPath = FormShape()
-        e.Graphics.DrawPath(New System.Drawing.Pen(Color.Black, 2), formGraphics)
-        Me.Region = New System.Drawing.Region(formGraphics)
+        Using formGraphics As System.Drawing.Drawing2D.GraphicsPath = FormShape()
+            Using borderPen As New System.Drawing.Pen(Color.Black, 2)
+                e.Graphics.DrawPath(borderPen, formGraphics)
+            End Using
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New System.Drawing.Region(formGraphics)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
     Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
@@ -98,18 +103,22 @@ Public Class frmStripsSetsManager
     ''' AddNewStrip, is reported as an unknown format.
     ''' </summary>
     Private Sub pb_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pb.DragDrop
+        Dim imgDropped As Image = Nothing
         Try
-            pb.Image = Image.FromFile(e.Data.GetData(DataFormats.FileDrop).GetValue(0).ToString())
+            imgDropped = Image.FromFile(e.Data.GetData(DataFormats.FileDrop).GetValue(0).ToString())
+            pb.Image = imgDropped
             pb.Tag = e.Data.GetData(DataFormats.FileDrop).GetValue(0).ToString()
 
             AddNewStrip()
             pb.Tag = ""
-            ' pbDropSave is hidden and only holds the placeholder image restored after each
-            ' attempt.
-            pb.Image = pbDropSave.Image
 
         Catch ex As Exception
             MessageBox.Show("Unknown Image Format", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            ' pbDropSave is hidden and only holds the placeholder image restored after each
+            ' attempt.
+            pb.Image = pbDropSave.Image
+            If imgDropped IsNot Nothing Then imgDropped.Dispose()
         End Try
     End Sub
     Private Sub pb_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pb.DragEnter
@@ -216,12 +225,14 @@ Public Class frmStripsSetsManager
 
                 If File.Exists(sFile) Then
                     pb.Tag = sFile
-                    pb.Image = Image.FromFile(sFile)
+                    Dim imgBrowsed As Image = Image.FromFile(sFile)
+                    pb.Image = imgBrowsed
                     pb.Refresh()
 
                     AddNewStrip()
                     pb.Tag = ""
                     pb.Image = pbDropSave.Image
+                    imgBrowsed.Dispose()
                    
                 End If
             End If
@@ -263,10 +274,13 @@ Public Class frmStripsSetsManager
         Try
             bThis = New Bitmap(IL.ImageSize.Width, IL.ImageSize.Height)
 
-            Using FS As New FileStream(ImageFileName, FileMode.Open)
+            Using FS As New FileStream(ImageFileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 pbThis.BackColor = Color.White
-                pbThis.Image = Image.FromStream(FS)
-                pbThis.DrawToBitmap(bThis, pbThis.ClientRectangle)
+                Using imgThis As Image = Image.FromStream(FS)
+                    pbThis.Image = imgThis
+                    pbThis.DrawToBitmap(bThis, pbThis.ClientRectangle)
+                    pbThis.Image = Nothing
+                End Using
             End Using
             Return bThis
 
@@ -286,6 +300,12 @@ Public Class frmStripsSetsManager
         Dim btn As RadioButton
         Dim sPath As String = Me.Tag
         With flpButtons
+            For i As Integer = .Controls.Count - 1 To 0 Step -1
+                Dim oldButton As Control = .Controls(i)
+                Dim oldFont As Font = oldButton.Font
+                oldButton.Dispose()
+                If oldFont IsNot .Font Then oldFont.Dispose()
+            Next
             .Controls.Clear()
             .SuspendLayout()
             .WrapContents = True
@@ -385,13 +405,17 @@ Public Class frmStripsSetsManager
 
         If sNames.Count > 0 Then
 
-            Dim sFileName As String = sNames(0)
+            For Each sFileName As String In sNames
+                Try
+                    Using Immagine As New Bitmap(sFileName)
 
-            Using Immagine As New Bitmap(sFileName)
-
-                stripW = Immagine.Width
-                stripH = Immagine.Height
-            End Using
+                        stripW = Immagine.Width
+                        stripH = Immagine.Height
+                    End Using
+                    Exit For
+                Catch ex As Exception
+                End Try
+            Next
         End If
 
         ListView1.Items.Clear()
@@ -414,7 +438,7 @@ Public Class frmStripsSetsManager
         ' factor then gives a tile height of 53.
         If stripH > stripW Then
             Scale = (256 / stripH)
-        Else
+        ElseIf stripW > 0 Then
             Scale = (256 / stripW)
         End If
 
@@ -452,11 +476,14 @@ Public Class frmStripsSetsManager
             ' size is read again from the next file.
             If IL.Images.Count = 0 Then
 
-                Using TMP As New Bitmap(sfile)
+                Try
+                    Using TMP As New Bitmap(sfile)
 
-                    stripH = TMP.Height
-                    stripW = TMP.Width
-                End Using
+                        stripH = TMP.Height
+                        stripW = TMP.Width
+                    End Using
+                Catch ex As Exception
+                End Try
             End If
 
             Dim Immagine As Bitmap = GetThumbNail(sfile)
@@ -485,10 +512,14 @@ Public Class frmStripsSetsManager
         ' NumericUpDown throws when a value is outside 0 to 2000 (the designer limits), so a strip
         ' wider or taller than 2000 px leaves the boxes at their previous values instead of
         ' failing the load.
-        On Error Resume Next
-
-        nrHeight.Value = stripH
-        nrWidth.Value = stripW
+        Try
+            nrHeight.Value = stripH
+        Catch ex As Exception
+        End Try
+        Try
+            nrWidth.Value = stripW
+        Catch ex As Exception
+        End Try
     End Sub
 
     ''' <summary>
@@ -546,8 +577,16 @@ Public Class frmStripsSetsManager
         ' slower than the default form redraw routine so it would seem choppy and 
         ' wouldn't be worth doing.
         ' 
-        Me.CreateGraphics.DrawPath(New System.Drawing.Pen(Color.Black, 2), FormShape())
-        Me.Region = New System.Drawing.Region(FormShape())
+        Using shapePath As System.Drawing.Drawing2D.GraphicsPath = FormShape()
+            Using g As Graphics = Me.CreateGraphics
+                Using borderPen As New System.Drawing.Pen(Color.Black, 2)
+                    g.DrawPath(borderPen, shapePath)
+                End Using
+            End Using
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New System.Drawing.Region(shapePath)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
     ''' <summary>
     ''' Removes a strip by sending its image and then its .ini to the Recycle Bin. AllDialogs asks
@@ -625,7 +664,7 @@ Public Class frmStripsSetsManager
                 Try
                     File.WriteAllLines(sDest, lines)
                 Catch ex As Exception
-
+                    MessageBox.Show(sCloneName & vbCrLf & "Unable to Clone Strip settings !" & vbCrLf & ex.Message, sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
                 LoadImages(sStripTemplateFolder & IIf(sCurrentFolder = "", "", Path.DirectorySeparatorChar) & sCurrentFolder)
                 Try
@@ -874,6 +913,11 @@ Public Class frmStripsSetsManager
                 pb.Tag = ""
                 pb.Image = pbDropSave.Image
                 Exit Sub
+            End If
+
+            If Not IsValidFileName(sThisStripName) Then
+                MessageBox.Show(sThisStripName & vbCrLf & "Invalid Strip name !", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Continue While
             End If
 
             Dim strippath As String = sStripTemplateFolder & IIf(sCurrentFolder = "", "", Path.DirectorySeparatorChar) & sCurrentFolder & Path.DirectorySeparatorChar & sThisStripName & "." & sImageFormat
