@@ -183,10 +183,12 @@ Public Class myDragLabel
                 RaiseEvent HasMoved(Me, e)
             End If
         End If
+        MyBase.OnMouseMove(e)
     End Sub
 
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         Drag = False
+        MyBase.OnMouseUp(e)
     End Sub
 
     Protected Overrides Sub OnMouseEnter(ByVal e As System.EventArgs)
@@ -195,6 +197,7 @@ Public Class myDragLabel
         ' Drawn straight to the screen outside OnPaint, so the next repaint removes it;
         ' OnMouseLeave invalidates for that.
         ControlPaint.DrawBorder(gr, Me.ClientRectangle, Color.Gray, ButtonBorderStyle.Dashed)
+        gr.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)
