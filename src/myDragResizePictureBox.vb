@@ -194,7 +194,7 @@ Public Class myDragResizePictureBox
             ' bounded control. There is no branch for a missing BoundedControl, so it must be set
             ' before any left-button drag.
             If x < Me._BoundCtrl.Left Then : Me.Left = Me._BoundCtrl.Left
-            ElseIf x > (Me._BoundCtrl.Width - Me.Width) Then : Me.Left = Me._BoundCtrl.Width - Me.Width
+            ElseIf x > ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left) Then : Me.Left = ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left)
             End If
 
             If y < Me._BoundCtrl.Top Then : Me.Top = Me._BoundCtrl.Top
@@ -234,7 +234,7 @@ Public Class myDragResizePictureBox
         If Me.Width > Me._BoundCtrl.Width Then Me.Width = Me._BoundCtrl.Width
         If Me.Height > Me._BoundCtrl.Height Then Me.Height = Me._BoundCtrl.Height
         If x < Me._BoundCtrl.Left Then : Me.Left = Me._BoundCtrl.Left
-        ElseIf x > (Me._BoundCtrl.Width - Me.Width) Then : Me.Left = Me._BoundCtrl.Width - Me.Width
+        ElseIf x > ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left) Then : Me.Left = ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left)
         End If
 
         If y < Me._BoundCtrl.Top Then : Me.Top = Me._BoundCtrl.Top
