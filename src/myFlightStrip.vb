@@ -309,6 +309,7 @@ Public Class myFlightStrip : Inherits PictureBox
             End If
 
             Dim MagnifyFont As New Font("Tahoma", myRectangle.Height / 2, FontStyle.Bold, GraphicsUnit.Pixel)
+            Dim myOwnFont As Font = MagnifyFont
             ' Only the family of this font is used, because the transform below sets the drawn
             ' size.
             If Parent IsNot Nothing Then MagnifyFont = Parent.Font
@@ -323,6 +324,7 @@ Public Class myFlightStrip : Inherits PictureBox
 
             Dim myMagnifyBrush As New SolidBrush(MagnifyBackcolor)
             e.Graphics.FillRectangle(myMagnifyBrush, myMagnifyRectangle)
+            myMagnifyBrush.Dispose()
             Dim sf As New StringFormat()
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
@@ -348,17 +350,25 @@ Public Class myFlightStrip : Inherits PictureBox
             ' Maps the path's bounds onto myRectangle's top-left, top-right and bottom-left
             ' corners. The callsign is stretched to fill the box whatever the font size, and its
             ' aspect ratio is not kept.
-            e.Graphics.Transform = New Drawing2D.Matrix(box, obliquePoints)
+            Dim myMatrix As New Drawing2D.Matrix(box, obliquePoints)
+            e.Graphics.Transform = myMatrix
 
             Dim back As New SolidBrush(tmpForeColor)
 
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-            e.Graphics.FillPath(New SolidBrush(tmpBackColor), gp)
-            e.Graphics.DrawPath(New Pen(tmpBackColor), gp)
+            Dim myPathBrush As New SolidBrush(tmpBackColor)
+            Dim myPathPen As New Pen(tmpBackColor)
+            e.Graphics.FillPath(myPathBrush, gp)
+            e.Graphics.DrawPath(myPathPen, gp)
             e.Graphics.ResetTransform()
 
             gp.Dispose()
             sf.Dispose()
+            back.Dispose()
+            myPathBrush.Dispose()
+            myPathPen.Dispose()
+            myMatrix.Dispose()
+            myOwnFont.Dispose()
         End If
 
     End Sub
@@ -395,8 +405,6 @@ Public Class myFlightStrip : Inherits PictureBox
         Dim tmpFont As Font
 
         Dim tmpRectangle As Rectangle
-        Dim tmpSkewSize As Integer
-        Dim tmpHorizontalSize As Integer
 
         Dim tmpImageFilename As String
         Dim tmpImageDestionationPoint As Point
@@ -491,8 +499,12 @@ Public Class myFlightStrip : Inherits PictureBox
                         ' The colour is a packed ARGB integer with alpha in the top byte.
                         ' -16777216 is opaque black, but 16711680 has alpha 0 and draws nothing.
                         ' Values outside the Integer range overflow.
+                        Dim tmpBrush As New SolidBrush(Color.FromArgb(Val(tmpValue(0))))
+                        Dim tmpPen As New Pen(tmpBrush.Color, 2)
+                        ' Stroke width grows with height: 24 px gives 2, 70 px gives 4.
+                        Dim tmpLinePen As New Pen(tmpBrush.Color, myDatafileRectangle.Height \ 35 + 2)
                         myGraphics.DrawString(myDatafileString, tmpFont, _
-                                              New SolidBrush(Color.FromArgb(Val(tmpValue(0)))), _
+                                              tmpBrush, _
                                               myDatafileRectangle.X, myDatafileRectangle.Y)
 
                         mySourcefileRectangle = myDatafileRectangle
@@ -502,44 +514,43 @@ Public Class myFlightStrip : Inherits PictureBox
                             tmpRectangle = mySourcefileRectangle
                             ' For an 80x24 box this inflates by 10 and 2, giving a 100x28 ellipse.
                             tmpRectangle.Inflate(myDatafileRectangle.Width \ 8, myDatafileRectangle.Height \ 12)
-                            myGraphics.DrawEllipse(New Pen(Color.FromArgb(Val(tmpValue(0))), 2), tmpRectangle)
+                            myGraphics.DrawEllipse(tmpPen, tmpRectangle)
                         End If
                         If Val(tmpValue(2)) <> 0 Then ' Skew
-                            ' Stroke width grows with height: 24 px gives 2, 70 px gives 4.
-                            tmpSkewSize = mySourcefileRectangle.Height \ 35 + 2
                             ' Two strokes meet a quarter-height left of the right edge, at
                             ' mid-height.
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpSkewSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width, myDatafileRectangle.Top, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width - myDatafileRectangle.Height \ 4, myDatafileRectangle.Height \ 2 + myDatafileRectangle.Top)
 
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpSkewSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width - myDatafileRectangle.Height \ 3, myDatafileRectangle.Top + myDatafileRectangle.Height \ 6, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width - myDatafileRectangle.Height \ 4, myDatafileRectangle.Height \ 2 + myDatafileRectangle.Top)
                         End If
                         If Val(tmpValue(3)) <> 0 Then ' HorizontalBorderSize
-                            tmpHorizontalSize = mySourcefileRectangle.Height \ 35 + 2
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left, myDatafileRectangle.Top + myDatafileRectangle.Height \ 2, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width, myDatafileRectangle.Top + myDatafileRectangle.Height \ 2)
                         End If
                         If Val(tmpValue(4)) <> 0 Then ' DiagonalRBorderSize
-                            tmpHorizontalSize = mySourcefileRectangle.Height \ 35 + 2
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left, myDatafileRectangle.Top + myDatafileRectangle.Height, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width, myDatafileRectangle.Top)
                         End If
                         ' The first stroke matches the diagonal-right line, and the second adds
                         ' the opposite diagonal.
                         If Val(tmpValue(5)) <> 0 Then ' DiagonalXBorderSize
-                            tmpHorizontalSize = mySourcefileRectangle.Height \ 35 + 2
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left, myDatafileRectangle.Top + myDatafileRectangle.Height, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width, myDatafileRectangle.Top)
-                            myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                            myGraphics.DrawLine(tmpLinePen, _
                                                 myDatafileRectangle.Left + myDatafileRectangle.Width, myDatafileRectangle.Top + myDatafileRectangle.Height, _
                                                 myDatafileRectangle.Left, myDatafileRectangle.Top)
                         End If
+                        tmpBrush.Dispose()
+                        tmpPen.Dispose()
+                        tmpLinePen.Dispose()
+                        tmpFont.Dispose()
                     ' Image layout: IMG|(x,y,w,h)|file name in sImgFolder|optional flags. A
                     ' missing file is skipped, but its flags are still drawn.
                     Case "IMG", "IMGDATA"
@@ -554,7 +565,7 @@ Public Class myFlightStrip : Inherits PictureBox
                         If FileExists(tmpImageFilePath) Then
                             Dim tmpImage As Image = Image.FromFile(tmpImageFilePath)
                             myGraphics.DrawImage(tmpImage, tmpImageDestionationPoint.X, tmpImageDestionationPoint.Y, tmpwidth, tmpHeight)
-                            tmpImage = Nothing
+                            tmpImage.Dispose()
                         End If
 
                         ' The flags field is optional for images but required for text entries.
@@ -568,41 +579,41 @@ Public Class myFlightStrip : Inherits PictureBox
 
                             tmpBorderRectangle = New Rectangle(Val(i(0)), Val(i(1)), Val(i(2)), Val(i(3)))
                             tmpRectangle = tmpBorderRectangle
+                            Dim tmpPen As New Pen(Color.FromArgb(Val(tmpValue(0))), 2)
+                            Dim tmpLinePen As New Pen(tmpPen.Color, tmpBorderRectangle.Height \ 35 + 2)
                             If Val(tmpValue(1)) <> 0 Then ' OvalBorder 
                                 tmpRectangle.Inflate(tmpBorderRectangle.Width \ 8, tmpBorderRectangle.Height \ 12)
-                                myGraphics.DrawEllipse(New Pen(Color.FromArgb(Val(tmpValue(0))), 2), tmpRectangle)
+                                myGraphics.DrawEllipse(tmpPen, tmpRectangle)
                             End If
                             If Val(tmpValue(2)) <> 0 Then ' Skew 
-                                tmpSkewSize = tmpBorderRectangle.Height \ 35 + 2
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpSkewSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                    tmpBorderRectangle.Left + tmpBorderRectangle.Width, tmpBorderRectangle.Top, _
                                                    tmpBorderRectangle.Left + tmpBorderRectangle.Width - tmpBorderRectangle.Height \ 4, tmpBorderRectangle.Height \ 2 + tmpBorderRectangle.Top)
 
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpSkewSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width - tmpBorderRectangle.Height \ 3, tmpBorderRectangle.Top + tmpBorderRectangle.Height \ 6, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width - tmpBorderRectangle.Height \ 4, tmpBorderRectangle.Height \ 2 + tmpBorderRectangle.Top)
                             End If
                             If Val(tmpValue(3)) <> 0 Then ' HorizontalBorderSize 
-                                tmpHorizontalSize = tmpBorderRectangle.Height \ 35 + 2
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                     tmpBorderRectangle.Left, tmpBorderRectangle.Top + tmpBorderRectangle.Height \ 2, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width, tmpBorderRectangle.Top + tmpBorderRectangle.Height \ 2)
                             End If
                             If Val(tmpValue(4)) <> 0 Then ' DiagonalRBorderSize 
-                                tmpHorizontalSize = tmpBorderRectangle.Height \ 35 + 2
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                     tmpBorderRectangle.Left, tmpBorderRectangle.Top + tmpBorderRectangle.Height, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width, tmpBorderRectangle.Top)
                             End If
                             If Val(tmpValue(5)) <> 0 Then ' DiagonalXBorderSize 
-                                tmpHorizontalSize = tmpBorderRectangle.Height \ 35 + 2
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                     tmpBorderRectangle.Left, tmpBorderRectangle.Top + tmpBorderRectangle.Height, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width, tmpBorderRectangle.Top)
-                                myGraphics.DrawLine(New Pen(Color.FromArgb(Val(tmpValue(0))), tmpHorizontalSize), _
+                                myGraphics.DrawLine(tmpLinePen, _
                                                     tmpBorderRectangle.Left + tmpBorderRectangle.Width, tmpBorderRectangle.Top + tmpBorderRectangle.Height, _
                                                     tmpBorderRectangle.Left, tmpBorderRectangle.Top)
                             End If
+                            tmpPen.Dispose()
+                            tmpLinePen.Dispose()
                         End If
                     ' Select Case ranges compare whole strings, so a line
                     ' "@MAGNIFIER_BACKCOLOR=-16777216" matches: digits and "-" sort below "Z". The
@@ -637,9 +648,9 @@ Public Class myFlightStrip : Inherits PictureBox
                 Dim myImage As Image
                 myImageStream = New FileStream(tmpFilename, FileMode.Open, FileAccess.Read)
                 myImage = Image.FromStream(myImageStream)
-                myImageStream.Close()
                 Image = ResizeImage(myImage, New Size(stripW, stripH), True)
                 myImage.Dispose()
+                myImageStream.Close()
             End If
 
         Catch ex As Exception
