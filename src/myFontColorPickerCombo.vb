@@ -87,6 +87,7 @@ Public Class myFontColorPickerCombo
         Dim itmsize As SizeF = g.MeasureString(Items(e.Index), Font)
         Dim rectheight As Integer = itmsize.Height
         g.FillRectangle(sb, e.Bounds.X, e.Bounds.Y, rectheight * 3, rectheight)
+        sb.Dispose()
         If e.State And DrawItemState.Selected Then
             g.DrawString(Items(e.Index).ToString, Font, Brushes.White, New RectangleF(e.Bounds.X + rectheight * 3, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
         ElseIf e.State = DrawItemState.HotLight Then
