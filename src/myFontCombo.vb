@@ -22,19 +22,23 @@ Public Class myFontCombo
         ' default.
         Dim aFont As New System.Drawing.Font(e.Font.Name, 14, FontStyle.Bold)
         If (e.State And DrawItemState.ComboBoxEdit) Then
+            aFont.Dispose()
             aFont = e.Font
         Else
             If (e.State And DrawItemState.Selected) = 0 Then
                 Try
-                    Dim fam As New FontFamily(FontName)
-                    ' The style flags combine into 0 to 15, so every combination is tried,
-                    ' starting with Regular. Families that throw keep the default.
-                    For fs As FontStyle = 0 To 15
-                        If fam.IsStyleAvailable(fs) Then
-                            aFont = New Font(fam.Name, 14, fs)
-                            Exit For
-                        End If
-                    Next
+                    Using fam As New FontFamily(FontName)
+                        ' The style flags combine into 0 to 15, so every combination is tried,
+                        ' starting with Regular. Families that throw keep the default.
+                        For fs As FontStyle = 0 To 15
+                            If fam.IsStyleAvailable(fs) Then
+                                Dim styled As New Font(fam.Name, 14, fs)
+                                aFont.Dispose()
+                                aFont = styled
+                                Exit For
+                            End If
+                        Next
+                    End Using
                 Catch ex As Exception
 
                 End Try
@@ -45,7 +49,10 @@ Public Class myFontCombo
 
         e.DrawBackground()
         e.DrawFocusRectangle()
-        e.Graphics.DrawString(FontName, aFont, New SolidBrush(e.ForeColor), e.Bounds.X, e.Bounds.Y)
+        Using br As New SolidBrush(e.ForeColor)
+            e.Graphics.DrawString(FontName, aFont, br, e.Bounds.X, e.Bounds.Y)
+        End Using
+        If aFont IsNot e.Font Then aFont.Dispose()
 
     End Sub
     Protected Overrides Sub OnMeasureItem(ByVal e As MeasureItemEventArgs)
