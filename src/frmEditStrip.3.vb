@@ -484,7 +484,7 @@ Partial Public Class frmEditStrip
             Dim sLine As String = sLines(i)
             ' Each record is "|"-separated:
             ' kind|(x,y)|(font)|(color,circle,check,strike,diagonal,cross,scope,content,attributes)|text.
-            ' A "|" inside the text would shift the fields.
+            ' The text is the rest of the line, so it may hold "|" itself.
             Dim sItems As String() = sLine.Split("|"c)
             Select Case sItems(0).ToUpper   ' dispatch the line read according to the data in item(0)
                 Case "TXT", "DATA"
@@ -514,7 +514,7 @@ Partial Public Class frmEditStrip
                         .BackColor = Color.White
                         .Padding = New Padding(0)
                         .Margin = New Padding(0)
-                        .Text = sItems(4)
+                        .Text = String.Join("|", sItems, 4, sItems.Length - 4)
                         ' Only DATA lines get DataOrigin "DATA". UpdateIvAcFields looks only at
                         ' those labels when matching FL and FIX fields.
                         .DataOrigin = IIf(sItems(0).ToUpper = "DATA", "DATA", "")

@@ -151,7 +151,7 @@ Partial Public Class frmManager
                     sColumns.CopyTo(columns, 0)
 
                     '*** GET TEXT ROW DATA
-                    sText = rowData(4)
+                    sText = String.Join("|", rowData, 4, rowData.Length - 4)
 
                     ' Substitution runs in sequence, so pilot text inserted here that contains a
                     ' later token such as %FL% is replaced again further down. No token is a

@@ -414,6 +414,8 @@ Partial Public Class frmStripSetupData
             Dim atemp() As String = {"", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", "", ""}
             aa.CopyTo(atemp, 0)
 
+            ' The text is the rest of the line, "|" included.
+            x(4) = String.Join("|", x, 4, x.Length - 4)
             Dim ctrlDragResize As New myDragLabel()
             With ctrlDragResize
               .Location = New Point(Val(paramsVals(0)), Val(paramsVals(1)) + pbstripDelta)
@@ -804,7 +806,7 @@ Partial Public Class frmStripSetupData
           ' Stored coordinates are used as they are, because drawing happens directly on the strip
           ' image.
           Dim Rect = New Rectangle(Val(paramsVals(0)), Val(paramsVals(1)), Val(paramsVals(2)), Val(paramsVals(3)))
-          g.DrawString(x(4), Fnt, New SolidBrush(Color.FromArgb(Val(atemp(0)))), Rect.X, Rect.Y)
+          g.DrawString(String.Join("|", x, 4, x.Length - 4), Fnt, New SolidBrush(Color.FromArgb(Val(atemp(0)))), Rect.X, Rect.Y)
           If Not Val(atemp(1)) = 0 Then
             Dim r As Rectangle = Rect
             r.Inflate(Rect.Width \ 8, Rect.Height \ 12)

@@ -471,7 +471,7 @@ Public Class myFlightStrip : Inherits PictureBox
                 myDatafileLine = sDatafileLines(iLine)
                 ' Text layout:
                 ' TYPE|(x,y,w,h)|font|(colour,oval,skew,horizontal,diagonalR,diagonalX)|text. Text
-                ' is field 4, so it must not contain "|".
+                ' is field 4 to the end of the line, so it may contain "|".
                 myKey = myDatafileLine.Split("|")
                 ' Record types are matched without regard to case.
                 Select Case myKey(0).ToUpper
@@ -494,7 +494,7 @@ Public Class myFlightStrip : Inherits PictureBox
                         myDatafileRectangle = New Rectangle( _
                             Val(sBordercolors(0)), Val(sBordercolors(1)), Val(sBordercolors(2)), Val(sBordercolors(3)))
 
-                        myDatafileString = myKey(4)
+                        myDatafileString = String.Join("|", myKey, 4, myKey.Length - 4)
 
                         ' The colour is a packed ARGB integer with alpha in the top byte.
                         ' -16777216 is opaque black, but 16711680 has alpha 0 and draws nothing.
