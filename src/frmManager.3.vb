@@ -431,6 +431,7 @@ Partial Public Class frmManager
         gr.DrawImageUnscaled(sysCur, halfWidth, halfHeight)
         Me.nodropCursor = New Cursor(baseImage.GetHicon())
         gr.Dispose()
+        sysCur.Dispose()
         baseImage.Dispose()
 
     End Sub
@@ -462,6 +463,7 @@ Partial Public Class frmManager
         gplus.Dispose()
         plusSign.Dispose()
         gr.Dispose()
+        sysCur.Dispose()
         baseImage.Dispose()
 
     End Sub
