@@ -188,6 +188,7 @@ Public Class frmRequestCallsign
     Private Sub ListView1_DoubleClick(sender As Object, e As System.EventArgs) Handles ListView1.DoubleClick
         Dim p = Me.ListView1.PointToClient(Cursor.Position)
         Dim o As ListViewItem = Me.ListView1.GetItemAt(p.X, p.Y)
+        If IsNothing(o) Then Exit Sub
         o.Selected = True
         ListView1.Select()
         btnOK.PerformClick()
