@@ -167,9 +167,10 @@ Public Class myDragLabel
                 Dim x, y As Integer
                 x = MousePosition.X - Off.X
                 y = MousePosition.Y - Off.Y
-                ' Horizontal range is BoundCtrl.Left up to BoundCtrl.Width minus the label width.
+                ' Horizontal range is BoundCtrl.Left up to BoundCtrl.Left + BoundCtrl.Width minus the
+                ' label width.
                 If x < Me._BoundCtrl.Left Then : Me.Left = Me._BoundCtrl.Left
-                ElseIf x > (Me._BoundCtrl.Width - Me.Width) Then : Me.Left = Me._BoundCtrl.Width - Me.Width
+                ElseIf x > ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left) Then : Me.Left = ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left)
                 Else : Me.Left = MousePosition.X - Off.X
                 End If
 
