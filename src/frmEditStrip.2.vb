@@ -209,6 +209,7 @@ Partial Public Class frmEditStrip
         ' leaves the combos out of the toolbar.
         Dim wW = IIf(pbStrip.Width <= 450, 450, pbStrip.Width)
         Dim wH As Integer = pbStrip.Height + ToolStrip1.Height
+        Dim oldRegion As Region = Me.Region
 
         If bCuttedForm Then
             Dim FmPath As New GraphicsPath
@@ -230,11 +231,13 @@ Partial Public Class frmEditStrip
             ' The region is rebuilt on every paint, so it follows any change in strip or toolbar
             ' size.
             Me.Region = New Region(FmPath)
+            FmPath.Dispose()
         Else
             Dim rct As New Rectangle(0, 0, wW, wH)
             Dim Rgn As New Region(rct)
             Me.Region = Rgn
         End If
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
     End Sub
 
     Private Sub GenerateIconFromStrip()
@@ -248,10 +251,10 @@ Partial Public Class frmEditStrip
         ' The strip is squeezed into 16x11 pixels from row 2. Black bottom and right edges and
         ' white top and left edges give it a raised border.
         g16.DrawImage(pbStrip.Image, 0, 2, 16, 11)
-        g16.DrawLine(New Pen(Color.Black), 0, 12, 14, 12) ' Down
-        g16.DrawLine(New Pen(Color.Black), 14, 12, 14, 4) ' Right
-        g16.DrawLine(New Pen(Color.White), 0, 2, 14, 2) ' Up
-        g16.DrawLine(New Pen(Color.White), 0, 2, 0, 12) ' Left
+        g16.DrawLine(Pens.Black, 0, 12, 14, 12) ' Down
+        g16.DrawLine(Pens.Black, 14, 12, 14, 4) ' Right
+        g16.DrawLine(Pens.White, 0, 2, 14, 2) ' Up
+        g16.DrawLine(Pens.White, 0, 2, 0, 12) ' Left
 
         bmp16_resized = ResizeImage(bmp16, New Size(16, 16), False)
         ico = Icon.FromHandle(bmp16_resized.GetHicon)

@@ -336,7 +336,9 @@ Public Class frmGeneralSettings
         End Using
         ' Region is rebuilt from the same path on every paint, so the window is clipped to the
         ' 4-pixel rounded outline that was just drawn.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New System.Drawing.Region(gp)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
         gp.Dispose()
 
     End Sub

@@ -258,7 +258,9 @@ Partial Public Class frmLayoutTemplate
             e.Graphics.DrawPath(pen, p)
         End Using
         ' The region follows the rounded outline with radius 4, clipping the corners outside it.
+        Dim oldRegion As Region = Region
         Region = New Region(p)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
         p.Dispose()
     End Sub
 

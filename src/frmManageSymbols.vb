@@ -55,8 +55,13 @@ Partial Public Class frmManageSymbols
     ''' </summary>
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim myPath As System.Drawing.Drawing2D.GraphicsPath = FormShape
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), myPath)
+        Using p As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(p, myPath)
+        End Using
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(myPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        myPath.Dispose()
     End Sub
 
     Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -184,8 +189,9 @@ Partial Public Class frmManageSymbols
             Dim B As New Bitmap(IL.ImageSize.Width, IL.ImageSize.Height)
 
             ' The image is drawn into B while the stream is still open. Only B leaves this method.
-            Using F As New System.IO.FileStream(ImageFileName, IO.FileMode.Open)
+            Using F As New System.IO.FileStream(ImageFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
                 thumb.BackColor = Color.White
+                If thumb.Image IsNot Nothing Then thumb.Image.Dispose()
                 thumb.Image = Image.FromStream(F)
                 thumb.DrawToBitmap(B, thumb.ClientRectangle)
             End Using
@@ -401,8 +407,12 @@ Partial Public Class frmManageSymbols
     ''' The region depends on the size, so it is rebuilt on every resize and not only on paint.
     ''' </summary>
     Private Sub MainForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-        Me.CreateGraphics().DrawPath(New Pen(Color.Black, 2), FormShape)
-        Me.Region = New Region(FormShape)
+        Using g As Graphics = Me.CreateGraphics(), p As New Pen(Color.Black, 2), gp As GraphicsPath = FormShape
+            g.DrawPath(p, gp)
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(gp)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
 
     ''' <summary>

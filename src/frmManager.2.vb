@@ -59,7 +59,10 @@ Partial Public Class frmManager
         End Using
 
         'Set the form's Region to the rounded rectangle.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(graphPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        graphPath.Dispose()
 
     End Sub
 

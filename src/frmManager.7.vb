@@ -556,16 +556,18 @@ Partial Public Class frmManager
         Try
             g.Clear(Color.White)
             If nPerc = 100 Then
-                g.FillRectangle(New SolidBrush(Color.LightGreen), New Rectangle(0, 0, 16, (16 * nPerc) \ 100))
+                g.FillRectangle(Brushes.LightGreen, New Rectangle(0, 0, 16, (16 * nPerc) \ 100))
             ElseIf nPerc = -100 Then
-                g.FillRectangle(New SolidBrush(Color.Yellow), New Rectangle(0, 0, 16, 16))
+                g.FillRectangle(Brushes.Yellow, New Rectangle(0, 0, 16, 16))
             ElseIf nPerc < 0 Then
-                g.FillRectangle(New SolidBrush(Color.OrangeRed), New Rectangle(0, 0, 16, 16))
+                g.FillRectangle(Brushes.OrangeRed, New Rectangle(0, 0, 16, 16))
             Else
-                g.FillRectangle(New SolidBrush(Color.LightBlue), New Rectangle(0, 0, 16, (16 * nPerc) \ 100))
+                g.FillRectangle(Brushes.LightBlue, New Rectangle(0, 0, 16, (16 * nPerc) \ 100))
             End If
-            g.DrawRectangle(New Pen(Color.Blue, 2), New Rectangle(0, 0, 16, 16))
-            g.DrawString(sMsg, f, New SolidBrush(Color.Black), 0, 0)
+            Using bluePen As New Pen(Color.Blue, 2)
+                g.DrawRectangle(bluePen, New Rectangle(0, 0, 16, 16))
+            End Using
+            g.DrawString(sMsg, f, Brushes.Black, 0, 0)
 
             ' Icon.FromHandle does not take ownership of the GetHicon handle, so the handle is
             ' released with DestroyIcon.
@@ -576,6 +578,7 @@ Partial Public Class frmManager
 
             b.Dispose()
             g.Dispose()
+            f.Dispose()
         Catch ex As Exception
 
         End Try

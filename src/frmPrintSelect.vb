@@ -49,10 +49,15 @@ Public Class frmPrintSelect
         ' Paint the Form to look like we want it...
         Dim path As Drawing2D.GraphicsPath = FormShape
 
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), path)
+        Using p As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(p, path)
+        End Using
 
         ' Just how to Make it shaped environtment ;) useless except for fun ;)
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(path)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        path.Dispose()
 
     End Sub
     Private ReadOnly Property FormShape() As Drawing2D.GraphicsPath
@@ -106,8 +111,12 @@ Public Class frmPrintSelect
         Me.Invalidate()
     End Sub
     Private Sub MainForm_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
-        Me.CreateGraphics.DrawPath(New Pen(Color.Black, 2), FormShape)
-        Me.Region = New Region(FormShape)
+        Using g As Graphics = Me.CreateGraphics, p As New Pen(Color.Black, 2), path As Drawing2D.GraphicsPath = FormShape
+            g.DrawPath(p, path)
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(path)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
 
     Private Sub frmPrintSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -256,8 +256,13 @@ Public Class frmStart
         borderPath.AddLine(Me.Width - R, Me.Height, R, Me.Height)
         borderPath.AddArc(New Rectangle(0, Me.Height - R, R, R), 90, 90)
         borderPath.CloseFigure()
-        gdraphics.DrawPath(New Pen(Color.Black, 2), borderPath)
+        Using p As New Pen(Color.Black, 2)
+            gdraphics.DrawPath(p, borderPath)
+        End Using
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(borderPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        borderPath.Dispose()
     End Sub
 
     Private Sub btnCtrlMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCtrlMinimize.Click

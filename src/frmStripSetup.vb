@@ -137,8 +137,13 @@ Public Class frmStripSetup
     ''' </summary>
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim shape As System.Drawing.Drawing2D.GraphicsPath = FormShape()
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), shape)
+        Using p As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(p, shape)
+        End Using
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(shape)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        shape.Dispose()
     End Sub
     Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
@@ -245,11 +250,16 @@ Public Class frmStripSetup
             Dim b As New SolidBrush(cBack)
 
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-            e.Graphics.FillPath(New SolidBrush(cFore), g_oTextPath)
-            e.Graphics.DrawPath(New Pen(cFore), g_oTextPath)
+            Using foreBrush As New SolidBrush(cFore), forePen As New Pen(cFore)
+                e.Graphics.FillPath(foreBrush, g_oTextPath)
+                e.Graphics.DrawPath(forePen, g_oTextPath)
+            End Using
             e.Graphics.ResetTransform()
             g_oTextPath.Dispose()
             sf.Dispose()
+            b0.Dispose()
+            b.Dispose()
+            fnt1.Dispose()
         End If
     End Sub
 
@@ -382,8 +392,12 @@ Public Class frmStripSetup
     ''' The Region is reset to the new size, or the form would stay clipped to its old outline.
     ''' </summary>
     Private Sub MainForm_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
-        Me.CreateGraphics.DrawPath(New Pen(Color.Black, 2), FormShape())
-        Me.Region = New Region(FormShape)
+        Using g As Graphics = Me.CreateGraphics, p As New Pen(Color.Black, 2), shape As System.Drawing.Drawing2D.GraphicsPath = FormShape()
+            g.DrawPath(p, shape)
+            Dim oldRegion As Region = Me.Region
+            Me.Region = New Region(shape)
+            If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        End Using
     End Sub
 
     Private Sub btnChgBg_Click(sender As Object, e As EventArgs) Handles btnChgBg.Click

@@ -143,6 +143,7 @@ Partial Public Class frmStripSetupData
     ' 211-pixel toolbar gives 261.
     Dim prop = IIf(pbStrip.Width > ToolStrip1.Width + 50, pbStrip.Width, ToolStrip1.Width + 50)
     prop1 = pbStrip.Height + ToolStrip1.Height
+    Dim oldRegion As Region = Me.Region
     If bCuttedForm Then
       Dim dim1 As New System.Drawing.Drawing2D.GraphicsPath()
 
@@ -156,12 +157,14 @@ Partial Public Class frmStripSetupData
       dim1.AddLine(prop, prop1, 0, prop1)
       dim1.CloseFigure()
       Me.Region = New Region(dim1)
+      dim1.Dispose()
       'Where Me is the form you're working with.
     Else
       Dim rect1 As New Rectangle(0, 0, prop, prop1)
       Dim reg1 As New Region(rect1)
       Me.Region = reg1
     End If
+    If oldRegion IsNot Nothing Then oldRegion.Dispose()
   End Sub
 
   Private Sub GenerateIconFromStrip()
@@ -173,11 +176,11 @@ Partial Public Class frmStripSetupData
     ' frame lines.
     graphics1.DrawImage(pbStrip.Image, 0, 2, 16, 11)
     '3d frame 
-    graphics1.DrawLine(New Pen(Color.Black), 0, 12, 14, 12)
-    graphics1.DrawLine(New Pen(Color.Black), 14, 12, 14, 4)
+    graphics1.DrawLine(Pens.Black, 0, 12, 14, 12)
+    graphics1.DrawLine(Pens.Black, 14, 12, 14, 4)
 
-    graphics1.DrawLine(New Pen(Color.White), 0, 2, 14, 2)
-    graphics1.DrawLine(New Pen(Color.White), 0, 2, 0, 12)
+    graphics1.DrawLine(Pens.White, 0, 2, 14, 2)
+    graphics1.DrawLine(Pens.White, 0, 2, 0, 12)
 
     Dim bmp As Bitmap = ResizeImage(bitmap1, New Size(16, 16), False)
     Dim icn As Icon = Icon.FromHandle(bmp.GetHicon)
@@ -354,32 +357,44 @@ Partial Public Class frmStripSetupData
         grx.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         grx.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         grx.TextRenderingHint = Drawing.Text.TextRenderingHint.ClearTypeGridFit
-        grx.DrawString(lbl.Text, lbl.Font, New SolidBrush(lbl.ForeColor), bounds.X, bounds.Y)
+        Using br As New SolidBrush(lbl.ForeColor)
+          grx.DrawString(lbl.Text, lbl.Font, br, bounds.X, bounds.Y)
+        End Using
         If lbl.WithCircle Then
           Dim r As Rectangle = bounds
           ' The ellipse grows by an eighth of the width and a twelfth of the height on each side.
           ' An 80x24 label gives a 100x28 ring.
           r.Inflate(bounds.Width \ 8, bounds.Height \ 12)
-          grx.DrawEllipse(New Pen(lbl.ForeColor, 2), r)
+          Using pn As New Pen(lbl.ForeColor, 2)
+            grx.DrawEllipse(pn, r)
+          End Using
         End If
         If lbl.WithCheckMark Then
           ' Line weight scales with height: 24 pixels gives 2, 70 pixels gives 4.
           Dim CheckMarkThickness As Integer = bounds.Height \ 35 + 2
-          grx.DrawLine(New Pen(lbl.ForeColor, CheckMarkThickness), lbl.Left + lbl.Width, lbl.Top - pbstripDelta, lbl.Left + lbl.Width - bounds.Height \ 4, bounds.Height \ 2 + lbl.Top - pbstripDelta)
-          grx.DrawLine(New Pen(lbl.ForeColor, CheckMarkThickness), lbl.Left + lbl.Width - bounds.Height \ 3, lbl.Top - pbstripDelta + bounds.Height \ 6, lbl.Left + lbl.Width - bounds.Height \ 4, bounds.Height \ 2 + lbl.Top - pbstripDelta)
+          Using pn As New Pen(lbl.ForeColor, CheckMarkThickness)
+            grx.DrawLine(pn, lbl.Left + lbl.Width, lbl.Top - pbstripDelta, lbl.Left + lbl.Width - bounds.Height \ 4, bounds.Height \ 2 + lbl.Top - pbstripDelta)
+            grx.DrawLine(pn, lbl.Left + lbl.Width - bounds.Height \ 3, lbl.Top - pbstripDelta + bounds.Height \ 6, lbl.Left + lbl.Width - bounds.Height \ 4, bounds.Height \ 2 + lbl.Top - pbstripDelta)
+          End Using
         End If
         If lbl.WithStrikeout Then
           Dim ThroughLineThickness As Integer = bounds.Height \ 35 + 2
-          grx.DrawLine(New Pen(lbl.ForeColor, ThroughLineThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height \ 2, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height \ 2)
+          Using pn As New Pen(lbl.ForeColor, ThroughLineThickness)
+            grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height \ 2, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height \ 2)
+          End Using
         End If
         If lbl.WithDiagonalStrikeout Then
           Dim DiagonalStrikeoutThickness As Integer = bounds.Height \ 35 + 2
-          grx.DrawLine(New Pen(lbl.ForeColor, DiagonalStrikeoutThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+          Using pn As New Pen(lbl.ForeColor, DiagonalStrikeoutThickness)
+            grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+          End Using
         End If
         If lbl.WithCross Then
           Dim CrossThickness As Integer = bounds.Height \ 35 + 2
-          grx.DrawLine(New Pen(lbl.ForeColor, CrossThickness), lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
-          grx.DrawLine(New Pen(lbl.ForeColor, CrossThickness), lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height, lbl.Left, lbl.Top - pbstripDelta)
+          Using pn As New Pen(lbl.ForeColor, CrossThickness)
+            grx.DrawLine(pn, lbl.Left, lbl.Top - pbstripDelta + lbl.Height, lbl.Left + lbl.Width, lbl.Top - pbstripDelta)
+            grx.DrawLine(pn, lbl.Left + lbl.Width, lbl.Top - pbstripDelta + lbl.Height, lbl.Left, lbl.Top - pbstripDelta)
+          End Using
         End If
 
       End If
@@ -806,29 +821,42 @@ Partial Public Class frmStripSetupData
           ' Stored coordinates are used as they are, because drawing happens directly on the strip
           ' image.
           Dim Rect = New Rectangle(Val(paramsVals(0)), Val(paramsVals(1)), Val(paramsVals(2)), Val(paramsVals(3)))
-          g.DrawString(String.Join("|", x, 4, x.Length - 4), Fnt, New SolidBrush(Color.FromArgb(Val(atemp(0)))), Rect.X, Rect.Y)
+          Using txtBrush As New SolidBrush(Color.FromArgb(Val(atemp(0))))
+            g.DrawString(String.Join("|", x, 4, x.Length - 4), Fnt, txtBrush, Rect.X, Rect.Y)
+          End Using
+          Fnt.Dispose()
           If Not Val(atemp(1)) = 0 Then
             Dim r As Rectangle = Rect
             r.Inflate(Rect.Width \ 8, Rect.Height \ 12)
-            g.DrawEllipse(New Pen(Color.FromArgb(Val(atemp(0))), 2), r)
+            Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), 2)
+              g.DrawEllipse(markPen, r)
+            End Using
           End If
           If Not Val(atemp(2)) = 0 Then
             Dim CheckMarkThickness As Integer = Rect.Height \ 35 + 2
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness), Rect.Left + Rect.Width, Rect.Top, Rect.Left + Rect.Width - Rect.Height \ 4, Rect.Height \ 2 + Rect.Top)
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness), Rect.Left + Rect.Width - Rect.Height \ 3, Rect.Top + Rect.Height \ 6, Rect.Left + Rect.Width - Rect.Height \ 4, Rect.Height \ 2 + Rect.Top)
+            Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness)
+              g.DrawLine(markPen, Rect.Left + Rect.Width, Rect.Top, Rect.Left + Rect.Width - Rect.Height \ 4, Rect.Height \ 2 + Rect.Top)
+              g.DrawLine(markPen, Rect.Left + Rect.Width - Rect.Height \ 3, Rect.Top + Rect.Height \ 6, Rect.Left + Rect.Width - Rect.Height \ 4, Rect.Height \ 2 + Rect.Top)
+            End Using
           End If
           If Not Val(atemp(3)) = 0 Then
             Dim ThroughLineThickness As Integer = Rect.Height \ 35 + 2
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), ThroughLineThickness), Rect.Left, Rect.Top + Rect.Height \ 2, Rect.Left + Rect.Width, Rect.Top + Rect.Height \ 2)
+            Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), ThroughLineThickness)
+              g.DrawLine(markPen, Rect.Left, Rect.Top + Rect.Height \ 2, Rect.Left + Rect.Width, Rect.Top + Rect.Height \ 2)
+            End Using
           End If
           If Not Val(atemp(4)) = 0 Then
             Dim DiagonalStrikeoutThickness As Integer = Rect.Height \ 35 + 2
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), DiagonalStrikeoutThickness), Rect.Left, Rect.Top + Rect.Height, Rect.Left + Rect.Width, Rect.Top)
+            Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), DiagonalStrikeoutThickness)
+              g.DrawLine(markPen, Rect.Left, Rect.Top + Rect.Height, Rect.Left + Rect.Width, Rect.Top)
+            End Using
           End If
           If Not Val(atemp(5)) = 0 Then
             Dim CrossThickness As Integer = Rect.Height \ 35 + 2
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness), Rect.Left, Rect.Top + Rect.Height, Rect.Left + Rect.Width, Rect.Top)
-            g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness), Rect.Left + Rect.Width, Rect.Top + Rect.Height, Rect.Left, Rect.Top)
+            Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness)
+              g.DrawLine(markPen, Rect.Left, Rect.Top + Rect.Height, Rect.Left + Rect.Width, Rect.Top)
+              g.DrawLine(markPen, Rect.Left + Rect.Width, Rect.Top + Rect.Height, Rect.Left, Rect.Top)
+            End Using
           End If
         ' The IMG second field is a file name inside sImgFolder. A missing file is skipped, and
         ' decorations are drawn only when a fourth field exists.
@@ -844,7 +872,7 @@ Partial Public Class frmStripSetupData
           If FileExists(imgFile) Then
             Dim id As System.Drawing.Image = Drawing.Image.FromFile(imgFile)
             g.DrawImage(id, location.X, location.Y, width, height)
-            id = Nothing
+            id.Dispose()
           End If
 
           If x.Count > 3 Then
@@ -856,25 +884,35 @@ Partial Public Class frmStripSetupData
             If Not Val(atemp(1)) = 0 Then
               Dim r As Rectangle = rect
               r.Inflate(rect.Width \ 8, rect.Height \ 12)
-              g.DrawEllipse(New Pen(Color.FromArgb(Val(atemp(0))), 2), r)
+              Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), 2)
+                g.DrawEllipse(markPen, r)
+              End Using
             End If
             If Not Val(atemp(2)) = 0 Then
               Dim CheckMarkThickness As Integer = rect.Height \ 35 + 2
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness), rect.Left + rect.Width, rect.Top, rect.Left + rect.Width - rect.Height \ 4, rect.Height \ 2 + rect.Top)
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness), rect.Left + rect.Width - rect.Height \ 3, rect.Top + rect.Height \ 6, rect.Left + rect.Width - rect.Height \ 4, rect.Height \ 2 + rect.Top)
+              Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), CheckMarkThickness)
+                g.DrawLine(markPen, rect.Left + rect.Width, rect.Top, rect.Left + rect.Width - rect.Height \ 4, rect.Height \ 2 + rect.Top)
+                g.DrawLine(markPen, rect.Left + rect.Width - rect.Height \ 3, rect.Top + rect.Height \ 6, rect.Left + rect.Width - rect.Height \ 4, rect.Height \ 2 + rect.Top)
+              End Using
             End If
             If Not Val(atemp(3)) = 0 Then
               Dim ThroughLineThickness As Integer = rect.Height \ 35 + 2
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), ThroughLineThickness), rect.Left, rect.Top + rect.Height \ 2, rect.Left + rect.Width, rect.Top + rect.Height \ 2)
+              Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), ThroughLineThickness)
+                g.DrawLine(markPen, rect.Left, rect.Top + rect.Height \ 2, rect.Left + rect.Width, rect.Top + rect.Height \ 2)
+              End Using
             End If
             If Not Val(atemp(4)) = 0 Then
               Dim DiagonalStrikeoutThickness As Integer = rect.Height \ 35 + 2
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), DiagonalStrikeoutThickness), rect.Left, rect.Top + rect.Height, rect.Left + rect.Width, rect.Top)
+              Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), DiagonalStrikeoutThickness)
+                g.DrawLine(markPen, rect.Left, rect.Top + rect.Height, rect.Left + rect.Width, rect.Top)
+              End Using
             End If
             If Not Val(atemp(5)) = 0 Then
               Dim CrossThickness As Integer = rect.Height \ 35 + 2
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness), rect.Left, rect.Top + rect.Height, rect.Left + rect.Width, rect.Top)
-              g.DrawLine(New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness), rect.Left + rect.Width, rect.Top + rect.Height, rect.Left, rect.Top)
+              Using markPen As New Pen(Color.FromArgb(Val(atemp(0))), CrossThickness)
+                g.DrawLine(markPen, rect.Left, rect.Top + rect.Height, rect.Left + rect.Width, rect.Top)
+                g.DrawLine(markPen, rect.Left + rect.Width, rect.Top + rect.Height, rect.Left, rect.Top)
+              End Using
             End If
           End If
       End Select
