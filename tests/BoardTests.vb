@@ -3,8 +3,8 @@ Imports System.Reflection
 Public Class BoardTests
 
     ''' <summary>
-    ''' A layout TOWER on the strip set TWR (DEP, whose data row shows the callsign, and ARR, both
-    ''' written with Windows line ends):
+    ''' A layout TOWER on the strip set TWR (DEP, whose data row shows the callsign beside the
+    ''' fixed text DEP, and ARR, both written with Windows line ends):
     ''' holder 0 with the bays DELIVERY and CLEARED, holder 1 with RUNWAY; a board background and a
     ''' bay background in the template's folder. A new session is started on it from the start
     ''' window, which opens the board. The layout's data source and interface settings are given.
@@ -15,7 +15,8 @@ Public Class BoardTests
         Directory.CreateDirectory(strips)
         NewImage(strips, "DEP.png", 400, 60, Color.LightYellow)
         NewImage(strips, "ARR.png", 400, 60, Color.LightPink)
-        File.WriteAllText(Path.Combine(strips, "DEP.ini"), "#DEP" & vbCrLf & "DATA|(10,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|%CSIGN%" & vbCrLf)
+        File.WriteAllText(Path.Combine(strips, "DEP.ini"), "#DEP" & vbCrLf & "DATA|(10,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|%CSIGN%" & vbCrLf &
+                          "TXT|(300,5,60,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|DEP" & vbCrLf)
         File.WriteAllText(Path.Combine(strips, "ARR.ini"), "#ARR" & vbCrLf)
         File.WriteAllText(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER.ini"), String.Join(vbLf,
             "[Settings]", "Name=TOWER", "Holders=2", "Strips=TWR", settings,
@@ -186,14 +187,17 @@ Public Class BoardTests
         Dim note As String = "TXT|(100,5,80,20)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0)|CLEARED FL100"
         File.AppendAllText(dlh4.DATfile, note & Environment.NewLine)
 
+        ' Refreshed again, the fixed text of the type is still there once.
+        Choose(board, dlh4, board.mnuRefreshData)
         Choose(board, dlh4, board.mnuRefreshData)
         Dim rows() As String = File.ReadAllLines(dlh4.DATfile)
-        Assert.Equal(2, rows.Length)
+        Assert.Equal(3, rows.Length)
         Assert.EndsWith("|DLH4", rows(0))
-        Assert.Equal(note, rows(1))
+        Assert.EndsWith("|DEP", rows(1))
+        Assert.Equal(note, rows(2))
 
         Choose(board, dlh4, board.mnuRefreshStrip)
-        Assert.Equal({rows(0)}, File.ReadAllLines(dlh4.DATfile))
+        Assert.Equal({rows(0), rows(1)}, File.ReadAllLines(dlh4.DATfile))
         Assert.Equal("Strip DLH4 reset", LastLogLine(board))
         CloseBoard(board)
     End Sub

@@ -18,11 +18,14 @@ Public Class NetworkDataTests
         File.WriteAllText(data, "!GENERAL" & vbCrLf & "RELOAD = 3" & vbCrLf &
             Fields(47, 0, "AZA123", 1, "100", 2, "Mario", 3, "PILOT", 7, "35000", 9, "1/B738/M-SDW", 11, "LIRF", 12, "F350", 13, "EGLL",
                    17, "1234", 30, "DCT ABC DCT", 41, "3", 45, "270") & vbCrLf &
+            Fields(47, 0, "DLH4", 3, "PILOT", 9, "A320/M", 41, "1", 45, "90") & vbCrLf &
             Fields(47, 0, "LIRF_TWR", 3, "ATC") & vbCrLf)
         Dim net As New OnlineNetworkInterface
         net.ParseData(data, StripManager.StripDataSource.FileIVAO)
 
-        Assert.Equal(New String() {"AZA123"}, CType(net.PilotList(), String()))
+        Assert.Equal(New String() {"AZA123", "DLH4"}, CType(net.PilotList(), String()).OrderBy(Function(c) c))
+        ' Type and equipment alone, without the wake part.
+        Assert.Null(net.Pilot("DLH4").aircraft)
         Dim p As OnlineNetworkInterface.PilotType = net.Pilot("AZA123")
         Assert.Equal("B738", p.aircraft)
         Assert.Equal("M", p.wake)
@@ -33,6 +36,20 @@ Public Class NetworkDataTests
         Assert.Equal("DCT ABC DCT", p.fproute)
         Assert.Equal(180, net.RefreshInterval)
         Assert.Null(net.Pilot("LIRF_TWR").callsign)
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatFailsToParseLeavesTheNextOneToBeParsed()
+        Dim row As String = Fields(47, 0, "AZA123", 3, "PILOT", 9, "1/B738/M-SDW", 41, "3", 45, "270")
+        Dim twice As String = Path.Combine(NewTempFolder(), "whazzup.txt")
+        File.WriteAllText(twice, row & vbCrLf & row & vbCrLf)
+        Dim net As New OnlineNetworkInterface
+        Assert.ThrowsAny(Of ArgumentException)(Sub() net.ParseData(twice, StripManager.StripDataSource.FileIVAO))
+
+        Dim once As String = Path.Combine(NewTempFolder(), "whazzup.txt")
+        File.WriteAllText(once, row.Replace("AZA123", "DLH4") & vbCrLf)
+        net.ParseData(once, StripManager.StripDataSource.FileIVAO)
+        Assert.Equal(New String() {"DLH4"}, CType(net.PilotList(), String()))
     End Sub
 
     <Fact>

@@ -56,7 +56,8 @@ Public Class StripEditorTests
         Dim strip As myFlightStrip = NewStrip(400, 60)
         StripManager.stripW = 400 : StripManager.stripH = 60
         File.WriteAllText(strip.DATfile, "TXT|(200,5,80,22)|(DejaVu Sans, 12pt)|(-16776961,0,0,0,0,0,,,,)|FL080" & vbLf &
-                          "TXT|(10,30,80,22)|(DejaVu Sans, 12pt)|(-16777216,0,0,0,0,0,,,,)|REMARK" & vbLf)
+                          "TXT|(10,30,80,22)|(DejaVu Sans, 12pt)|(-16777216,0,0,0,0,0,,,,)|REMARK" & vbLf &
+                          "TXT|(250,30,80,22)|(DejaVu Sans, 12pt)|(-16777216,0,0,0,0,0,,,,)|RWY 27|09" & vbLf)
 
         Dim editor As New frmEditStrip
         editor.ShowStrip(strip)
@@ -77,6 +78,8 @@ Public Class StripEditorTests
         Dim rows() As String = File.ReadAllLines(strip.DATfile)
         Assert.Matches("^TXT\|\(200,5,\d+,22\)\|[^|]+\|\(-16776961,[^|]+\|FL120$", rows.Single(Function(r) r.EndsWith("FL120")))
         Assert.Matches("^TXT\|\(10,30,\d+,22\)\|[^|]+\|\(-16777216,[^|]+\|NOTE$", rows.Single(Function(r) r.EndsWith("NOTE")))
+        ' A text that holds "|" is read and saved whole.
+        Assert.Single(rows, Function(r) r.EndsWith(")|RWY 27|09"))
     End Sub
 
 End Class

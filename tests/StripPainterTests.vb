@@ -23,6 +23,8 @@ Public Class StripPainterTests
         Using f As New frmStripPainter
             f.EditStrip(Path.GetDirectoryName(image), image)
             f.Show()
+            ' A right click with no shape being drawn leaves the strip as it is.
+            Raise(f.picCanvas, "MouseDown", New MouseEventArgs(MouseButtons.Right, 1, 30, 15, 0))
             ' A line 3 wide, then a white rectangle over its right half.
             f.btnLine.PerformClick()
             Drag(f.picCanvas, 5, 10, 50, 10)

@@ -154,7 +154,8 @@ Public Class StripSetsTests
             Assert.Equal(45, s.nrRTE.Value)
             s.nrRTE.Value = 99
             AnswerDialogs("!Cancel")
-            s.btnCancel.PerformClick()
+            ' Escape, which is the Cancel button.
+            GetType(Form).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(s, {Keys.Escape})
         End Using
         Assert.Equal(saved, File.ReadAllLines(ini))
     End Sub
