@@ -97,7 +97,7 @@ Partial Public Class frmEditStrip
         Me.Show()
     End Sub
 
-    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmEditStrip_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Check if some editing has been done
         bStripToSave = True
         SaveStrip()

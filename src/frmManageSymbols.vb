@@ -64,7 +64,7 @@ Partial Public Class frmManageSymbols
         myPath.Dispose()
     End Sub
 
-    Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmManageSymbols_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
     ''' <summary>

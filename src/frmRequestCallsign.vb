@@ -82,7 +82,7 @@ Public Class frmRequestCallsign
             txtName.Clear()
         End If
     End Sub
-    Private Sub frmRequestStrip_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmRequestCallsign_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The form stays hidden while the list and the form are sized, and is shown again at the
         ' end.
         Me.Visible = False

@@ -288,7 +288,7 @@ Public Class frmStart
     ''' Closing this form ends the whole application, after the exit is logged. A close raised by
     ''' Application.Exit itself does not call it again.
     ''' </summary>
-    Private Sub main_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStart_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Logfile("99 Application Exit")
         If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub

@@ -68,7 +68,7 @@ Public Class frmStripPainter
         Return
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmStripPainter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = lblCaption.Text
         AddHandler Me.MouseMove, AddressOf Sub_MouseMove
         AddHandler Me.MouseDown, AddressOf Sub_MouseDown

@@ -145,7 +145,7 @@ Public Class frmStripSetup
         If oldRegion IsNot Nothing Then oldRegion.Dispose()
         shape.Dispose()
     End Sub
-    Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStripSetup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
 
@@ -153,7 +153,7 @@ Public Class frmStripSetup
     ''' The captions use sStripName, so they are filled only if EditStrip ran before the form
     ''' loaded.
     ''' </summary>
-    Private Sub frmManageStripsSet_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmStripSetup_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Look for ToolTips
 
         AddHandler btnOK.MouseEnter, AddressOf btn_MouseEnter

@@ -40,7 +40,7 @@ Partial Public Class frmStripSetupData
 
   Public Sub New()
     InitializeComponent()
-    AddHandler Me.Load, AddressOf frmEditStrip_Load
+    AddHandler Me.Load, AddressOf frmStripSetupData_Load
   End Sub
 
   ''' <summary>
@@ -98,7 +98,7 @@ Partial Public Class frmStripSetupData
     End If
   End Sub
 
-  Private Sub frmEditStrip_Load(ByVal sender As Object, ByVal e As EventArgs)
+  Private Sub frmStripSetupData_Load(ByVal sender As Object, ByVal e As EventArgs)
     ' ShowStrip runs before the form loads and has already set up the data fields listed here.
     LoadContextMenu()
     StripDefaultFont = New Font("Tahoma", 10)
@@ -129,7 +129,7 @@ Partial Public Class frmStripSetupData
   End Sub
 
 
-  Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+  Private Sub frmStripSetupData_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     ' Saving happens before pbStrip is disposed, while the labels and their bounds still exist.
     SaveStrip()
     bStripToSave = False

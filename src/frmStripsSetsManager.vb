@@ -50,9 +50,9 @@ Public Class frmStripsSetsManager
             If oldRegion IsNot Nothing Then oldRegion.Dispose()
         End Using
     End Sub
-    Private Sub frmSelectImage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStripsSetsManager_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
-    Private Sub frmManageStripsSet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmStripsSetsManager_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         AddHandler btnOK.MouseEnter, AddressOf btn_MouseEnter
         AddHandler btnOK.MouseLeave, AddressOf btn_MouseLeave
 
