@@ -112,9 +112,9 @@ Partial Public Class frmEditStrip
         Dim MyData As String = IO.File.ReadAllText(DatFile)
         ' Splitting on both CR and LF leaves an empty entry between them, and RemoveEmptyEntries
         ' drops it along with any blank line.
-        Dim myStristrings() As String = MyData.Split(Environment.NewLine.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-        For li As Integer = 0 To myStristrings.Count - 1
-            Dim argString As String = myStristrings(li)
+        Dim myStripStrings() As String = MyData.Split(Environment.NewLine.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+        For li As Integer = 0 To myStripStrings.Count - 1
+            Dim argString As String = myStripStrings(li)
             Dim sStripComponents() As String = argString.Split("|"c)
             ' The keyword match ignores case. DATA lines render exactly like TXT here with the
             ' saved text, and no runtime value is substituted in this method.

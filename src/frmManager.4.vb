@@ -52,16 +52,16 @@ Partial Public Class frmManager
         ' created InOutData holds.
         If Not IsNothing(IvAc) Then
 
-            Dim FargetData As New InterfaceIvAc.InOutData
+            Dim TargetData As New InterfaceIvAc.InOutData
             If IvAc.Running Then
 
                 IvAc.RefreshData()
 
-                FargetData = IvAc.SelectedTraffic(fromStrip.CallSign)
+                TargetData = IvAc.SelectedTraffic(fromStrip.CallSign)
             End If
-            If Not IsNothing(FargetData) Then
-                sFL = FargetData.FlightLevel
-                sWPT = FargetData.Waypoint
+            If Not IsNothing(TargetData) Then
+                sFL = TargetData.FlightLevel
+                sWPT = TargetData.Waypoint
             End If
         End If
 

@@ -244,7 +244,7 @@ Public Class frmStart
     ''' shape. The path uses the current Width and Height and is rebuilt on every paint.
     ''' </summary>
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim gdraphics As Graphics = e.Graphics
+        Dim formGraphics As Graphics = e.Graphics
         Dim borderPath As New GraphicsPath
         Dim R As Integer = 4
         borderPath.StartFigure()
@@ -257,7 +257,7 @@ Public Class frmStart
         borderPath.AddArc(New Rectangle(0, Me.Height - R, R, R), 90, 90)
         borderPath.CloseFigure()
         Using p As New Pen(Color.Black, 2)
-            gdraphics.DrawPath(p, borderPath)
+            formGraphics.DrawPath(p, borderPath)
         End Using
         Dim oldRegion As Region = Me.Region
         Me.Region = New Region(borderPath)

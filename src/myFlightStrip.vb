@@ -407,7 +407,7 @@ Public Class myFlightStrip : Inherits PictureBox
         Dim tmpRectangle As Rectangle
 
         Dim tmpImageFilename As String
-        Dim tmpImageDestionationPoint As Point
+        Dim tmpImageDestinationPoint As Point
         Dim tmpwidth As Integer
         Dim tmpHeight As Integer
         Dim tmpImageFilePath As String
@@ -557,14 +557,14 @@ Public Class myFlightStrip : Inherits PictureBox
                         tmpImageFilename = myKey(1).Replace("(", "").Replace(")", "")
                         i = tmpImageFilename.Split(",")
                         tmpImageFilename = myKey(2)
-                        tmpImageDestionationPoint = New Point(Val(i(0)), Val(i(1)))
+                        tmpImageDestinationPoint = New Point(Val(i(0)), Val(i(1)))
                         tmpwidth = Val(i(2))
                         tmpHeight = Val(i(3))
                         tmpImageFilePath = sImgFolder & DirectorySeparatorChar & tmpImageFilename
 
                         If FileExists(tmpImageFilePath) Then
                             Dim tmpImage As Image = Image.FromFile(tmpImageFilePath)
-                            myGraphics.DrawImage(tmpImage, tmpImageDestionationPoint.X, tmpImageDestionationPoint.Y, tmpwidth, tmpHeight)
+                            myGraphics.DrawImage(tmpImage, tmpImageDestinationPoint.X, tmpImageDestinationPoint.Y, tmpwidth, tmpHeight)
                             tmpImage.Dispose()
                         End If
 
