@@ -244,7 +244,7 @@ Public Class frmStart
     ''' shape. The path uses the current Width and Height and is rebuilt on every paint.
     ''' </summary>
     Private Sub thisForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        Dim gdraphics As Graphics = e.Graphics
+        Dim formGraphics As Graphics = e.Graphics
         Dim borderPath As New GraphicsPath
         Dim R As Integer = 4
         borderPath.StartFigure()
@@ -256,8 +256,13 @@ Public Class frmStart
         borderPath.AddLine(Me.Width - R, Me.Height, R, Me.Height)
         borderPath.AddArc(New Rectangle(0, Me.Height - R, R, R), 90, 90)
         borderPath.CloseFigure()
-        gdraphics.DrawPath(New Pen(Color.Black, 2), borderPath)
+        Using p As New Pen(Color.Black, 2)
+            formGraphics.DrawPath(p, borderPath)
+        End Using
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(borderPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        borderPath.Dispose()
     End Sub
 
     Private Sub btnCtrlMinimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCtrlMinimize.Click
@@ -283,7 +288,7 @@ Public Class frmStart
     ''' Closing this form ends the whole application, after the exit is logged. A close raised by
     ''' Application.Exit itself does not call it again.
     ''' </summary>
-    Private Sub main_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmStart_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Logfile("99 Application Exit")
         If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub

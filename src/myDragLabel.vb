@@ -167,9 +167,10 @@ Public Class myDragLabel
                 Dim x, y As Integer
                 x = MousePosition.X - Off.X
                 y = MousePosition.Y - Off.Y
-                ' Horizontal range is BoundCtrl.Left up to BoundCtrl.Width minus the label width.
+                ' Horizontal range is BoundCtrl.Left up to BoundCtrl.Left + BoundCtrl.Width minus the
+                ' label width.
                 If x < Me._BoundCtrl.Left Then : Me.Left = Me._BoundCtrl.Left
-                ElseIf x > (Me._BoundCtrl.Width - Me.Width) Then : Me.Left = Me._BoundCtrl.Width - Me.Width
+                ElseIf x > ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left) Then : Me.Left = ((Me._BoundCtrl.Width - Me.Width) + Me._BoundCtrl.Left)
                 Else : Me.Left = MousePosition.X - Off.X
                 End If
 
@@ -183,10 +184,12 @@ Public Class myDragLabel
                 RaiseEvent HasMoved(Me, e)
             End If
         End If
+        MyBase.OnMouseMove(e)
     End Sub
 
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         Drag = False
+        MyBase.OnMouseUp(e)
     End Sub
 
     Protected Overrides Sub OnMouseEnter(ByVal e As System.EventArgs)
@@ -195,6 +198,7 @@ Public Class myDragLabel
         ' Drawn straight to the screen outside OnPaint, so the next repaint removes it;
         ' OnMouseLeave invalidates for that.
         ControlPaint.DrawBorder(gr, Me.ClientRectangle, Color.Gray, ButtonBorderStyle.Dashed)
+        gr.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)

@@ -54,10 +54,15 @@ Partial Public Class frmManager
         graphPath.CloseFigure() ' Left edge 
 
         'Draw the rounded rectangle.
-        e.Graphics.DrawPath(New Pen(Color.Black, 2), graphPath)
+        Using borderPen As New Pen(Color.Black, 2)
+            e.Graphics.DrawPath(borderPen, graphPath)
+        End Using
 
         'Set the form's Region to the rounded rectangle.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(graphPath)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        graphPath.Dispose()
 
     End Sub
 

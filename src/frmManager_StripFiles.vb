@@ -52,16 +52,16 @@ Partial Public Class frmManager
         ' created InOutData holds.
         If Not IsNothing(IvAc) Then
 
-            Dim FargetData As New InterfaceIvAc.InOutData
+            Dim TargetData As New InterfaceIvAc.InOutData
             If IvAc.Running Then
 
                 IvAc.RefreshData()
 
-                FargetData = IvAc.SelectedTraffic(fromStrip.CallSign)
+                TargetData = IvAc.SelectedTraffic(fromStrip.CallSign)
             End If
-            If Not IsNothing(FargetData) Then
-                sFL = FargetData.FlightLevel
-                sWPT = FargetData.Waypoint
+            If Not IsNothing(TargetData) Then
+                sFL = TargetData.FlightLevel
+                sWPT = TargetData.Waypoint
             End If
         End If
 
@@ -121,6 +121,9 @@ Partial Public Class frmManager
             ' READ THIS DATAROW
             sLine = sArray(iLen)
 
+            ' On a data refresh the text and image rows come from the existing data file below
+            If bRefreshOnlyData AndAlso (sLine.StartsWith("TXT|") Or sLine.StartsWith("IMG|")) Then Continue For
+
             ' BREAK INTO COLUMNS
             Dim rowData() As String = sLine.Split("|"c)
 
@@ -148,7 +151,7 @@ Partial Public Class frmManager
                     sColumns.CopyTo(columns, 0)
 
                     '*** GET TEXT ROW DATA
-                    sText = rowData(4)
+                    sText = String.Join("|", rowData, 4, rowData.Length - 4)
 
                     ' Substitution runs in sequence, so pilot text inserted here that contains a
                     ' later token such as %FL% is replaced again further down. No token is a
