@@ -49,7 +49,6 @@ Public Class OnlineNetworkInterface
         Busy = True
         Try
             If sWhazzupFile = "" Then
-                Busy = False
                 Exit Sub
             End If
             Dim sFile As String = sWhazzupFile
@@ -61,7 +60,6 @@ Public Class OnlineNetworkInterface
                     ' LastUpdate starts at DateTime.MinValue, so the first parse always runs. After
                     ' that the file is skipped unless it is newer and a table already exists.
                     If DateTime.Compare(ServerFileDate, LastUpdate) <= 0 And Not (IsNothing(aryPilot)) Then
-                        Busy = False
                         Exit Sub
                     End If
                 End If
@@ -81,7 +79,7 @@ Public Class OnlineNetworkInterface
                     Exit For
                 Next
                 If sWhazzup = "" Then
-                    Busy = False : Exit Sub
+                    Exit Sub
                 End If
 
                 ' Rows are split on CR, or on LF if there is no CR. With CRLF endings a leading LF
