@@ -380,8 +380,6 @@ Partial Public Class frmManager
             ' whatever its natural size.
             g.Transform = New Matrix(rect, dest_points)
 
-            Dim backBrush As New SolidBrush(originalBc)
-
             g.SmoothingMode = SmoothingMode.AntiAlias
             Using foreBrush As New SolidBrush(originalFc), forePen As New Pen(originalFc)
                 g.FillPath(foreBrush, path)
@@ -395,7 +393,6 @@ Partial Public Class frmManager
             path.Dispose()
             format.Dispose()
             redBrush.Dispose()
-            backBrush.Dispose()
             If sender.Parent Is Nothing Then myFont.Dispose()
             g.Dispose()
         End Using

@@ -247,7 +247,6 @@ Public Class frmStripSetup
             ' whatever its length. The transform is reset afterwards so later painting is not
             ' scaled.
             e.Graphics.Transform = New System.Drawing.Drawing2D.Matrix(bounds, pts)
-            Dim b As New SolidBrush(cBack)
 
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             Using foreBrush As New SolidBrush(cFore), forePen As New Pen(cFore)
@@ -258,7 +257,6 @@ Public Class frmStripSetup
             g_oTextPath.Dispose()
             sf.Dispose()
             b0.Dispose()
-            b.Dispose()
             fnt1.Dispose()
         End If
     End Sub

@@ -353,8 +353,6 @@ Public Class myFlightStrip : Inherits PictureBox
             Dim myMatrix As New Drawing2D.Matrix(box, obliquePoints)
             e.Graphics.Transform = myMatrix
 
-            Dim back As New SolidBrush(tmpForeColor)
-
             e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             Dim myPathBrush As New SolidBrush(tmpBackColor)
             Dim myPathPen As New Pen(tmpBackColor)
@@ -364,7 +362,6 @@ Public Class myFlightStrip : Inherits PictureBox
 
             gp.Dispose()
             sf.Dispose()
-            back.Dispose()
             myPathBrush.Dispose()
             myPathPen.Dispose()
             myMatrix.Dispose()
