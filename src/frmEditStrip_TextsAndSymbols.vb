@@ -547,9 +547,8 @@ Partial Public Class frmEditStrip
         For Each CurrentLbl As myDragLabel In Me.Controls.OfType(Of myDragLabel)()
             Dim bSkip As Boolean = False
             If Not lblExcept Is Nothing Then
-                ' Labels are matched by Name; the excepted one keeps its selection and stacking
-                ' order.
-                If CurrentLbl.Name = lblExcept.Name Then
+                ' The excepted label itself keeps its selection and stacking order.
+                If CurrentLbl Is lblExcept Then
                     bSkip = True
                 End If
             End If

@@ -1,4 +1,4 @@
-Imports System.Runtime.InteropServices
+﻿Imports System.Runtime.InteropServices
 Imports System.Drawing.Drawing2D
 Imports System.IO.MemoryStream
 Imports Ionic.Zip
@@ -27,6 +27,8 @@ Partial Public Class frmEditStrip
                 Point.Y = Point.Y - N
                 Me.Location = Point
             End If
+        Else
+            ' A move with the button up ends the drag, so only a press on the tool strip starts one.
             MouseIsDown = False
         End If
     End Sub

@@ -35,6 +35,16 @@ Public Class StripEditorTests
         editor.mnuAddTime.PerformClick()
         Dim time As myDragLabel = editor.Controls.OfType(Of myDragLabel)().Single()
         time.Location = New Point(20, 40)
+        ' A click on a second added text leaves the first one no longer selected.
+        editor.mnuAddTime.PerformClick()
+        For Each text As myDragLabel In editor.Controls.OfType(Of myDragLabel)().OrderBy(Function(l) l IsNot time)
+            Raise(text, "MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Next
+        Assert.False(time.Selected)
+        ' The window follows the mouse for the whole drag of its tool strip.
+        Dim before As Point = editor.Location
+        DragBy(editor.ToolStrip1, 60, 10)
+        Assert.Equal(before + New Size(60, 10), editor.Location)
         editor.Close()
 
         Assert.Contains("|" & time.Text, File.ReadAllText(strip.DATfile))

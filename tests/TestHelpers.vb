@@ -6,6 +6,28 @@
 ''' </summary>
 Public Module TestHelpers
 
+    ''' <summary>
+    ''' Presses the left button on a control and moves the mouse by dx, dy in two steps.
+    ''' </summary>
+    Public Sub DragBy(target As Control, dx As Integer, dy As Integer)
+        Cursor.Position = New Point(500, 500)
+        Raise(target, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        For Each part As Integer In {1, 2}
+            Cursor.Position = New Point(500 + dx * part \ 2, 500 + dy * part \ 2)
+            Raise(target, "MouseMove", New MouseEventArgs(MouseButtons.Left, 0, 5, 5, 0))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Types a file name into the open file dialog, as an answer to AnswerDialogs; its Open button
+    ''' is then clicked.
+    ''' </summary>
+    Public Function FileName(file As String) As String
+        Dim dialog As Form = Application.OpenForms.Cast(Of Form)().Last(Function(w) w.Modal)
+        dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+        Return "Open"
+    End Function
+
     Public Function NewTempFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "fsm-test-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
@@ -82,7 +104,8 @@ Public Module TestHelpers
     ''' <summary>
     ''' Answers, in turn, the modal dialogs that the next handler opens (InputBox, MessageBox, the colour
     ''' dialog): a String is typed into the dialog's text box and OK is clicked; "!Caption"
-    ''' clicks that button instead; a Sub runs first (e.g. sets the colour) and OK is clicked.
+    ''' clicks that button instead; a Sub runs first (e.g. sets the colour) and OK is clicked, or
+    ''' the button that a Function returns.
     ''' </summary>
     Public Sub AnswerDialogs(ParamArray answers() As Object)
         Dim pending As New Queue(Of Object)(answers)
@@ -98,7 +121,7 @@ Public Module TestHelpers
                 If pending.Count = 0 Then ticker.Dispose()
                 Dim caption As String = "OK"
                 If TypeOf answer Is [Delegate] Then
-                    CType(answer, [Delegate]).DynamicInvoke()
+                    caption = If(CType(answer, [Delegate]).DynamicInvoke(), caption)
                 ElseIf CStr(answer).StartsWith("!") Then
                     caption = CStr(answer).Substring(1)
                 Else
