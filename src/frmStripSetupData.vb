@@ -104,6 +104,9 @@ Partial Public Class frmStripSetupData
     StripDefaultFont = New Font("Tahoma", 10)
     StripDefaultColor = Color.Black
     StripFont = StripDefaultFont
+    ' The window has no title bar; it is moved by dragging its tool strip, as the strip editor is.
+    AddHandler ToolStrip1.MouseMove, AddressOf Sub_MouseMove
+    AddHandler ToolStrip1.MouseDown, AddressOf Sub_MouseDown
   End Sub
 
   Private Sub Sub_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
@@ -114,7 +117,8 @@ Partial Public Class frmStripSetupData
         Point.Y = Point.Y - N
         Me.Location = Point
       End If
-      ' Cleared on the first left-button move, so each press repositions the window once.
+    Else
+      ' A move with the button up ends the drag, so only a press on the tool strip starts one.
       MouseIsDown = False
     End If
   End Sub
@@ -458,6 +462,11 @@ Partial Public Class frmStripSetupData
               .Font = Fnt
               .BoundedControl = pbStrip
               .ForeColor = Color.FromArgb(Val(atemp(0)))
+              .WithCircle = (Val(atemp(1)) <> 0)
+              .WithCheckMark = (Val(atemp(2)) <> 0)
+              .WithStrikeout = (Val(atemp(3)) <> 0)
+              .WithDiagonalStrikeout = (Val(atemp(4)) <> 0)
+              .WithCross = (Val(atemp(5)) <> 0)
               .Scope = ToolTip1.GetToolTip(ctrlDragResize)
               ' Content holds the raw line text with placeholders. Text holds the substituted
               ' display value.
@@ -719,8 +728,8 @@ Partial Public Class frmStripSetupData
     Dim stripName As String = sStripName
     Dim stripFileName As String = sSourceStripFilename
     Dim sb As New StringBuilder
-    ' Only lines starting with @, # or ; and blank lines are copied back. Every other line, IMG
-    ' and IMGDATA included, is dropped, and only the current labels are written after them.
+    ' Lines starting with @, # or ;, blank lines and the IMG and IMGDATA lines, which this form
+    ' draws but does not edit, are copied back. The current labels are written after them.
     sContent = File.ReadAllLines(sSourceStripFilename)
     For Each ln In sContent
       If ln.Trim.StartsWith("@") Then
@@ -730,6 +739,8 @@ Partial Public Class frmStripSetupData
       ElseIf ln.Trim = "" Then
         sb.Append(ln).AppendLine()
       ElseIf ln.Trim.StartsWith(";") Then
+        sb.Append(ln).AppendLine()
+      ElseIf ln.Trim.ToUpper.StartsWith("IMG") Then
         sb.Append(ln).AppendLine()
       End If
     Next

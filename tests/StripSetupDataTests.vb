@@ -13,11 +13,15 @@ Public Class StripSetupDataTests
         End Using
         Dim data As String = Path.Combine(folder, "DEP.tmp")
         File.WriteAllLines(data, {"@ROUTE_BREAK=30", "DATA|(10,5,44,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|%CSIGN%",
-                                  "TXT|(100,30,40,17)|(Tahoma, 10pt)|(-16777216,0,0,0,0,0,,,,)|RWY"})
+                                  "TXT|(100,30,40,17)|(Tahoma, 10pt)|(-16777216,1,0,1,0,0,,,,)|RWY", "IMG|(300,5,20,20)|ARROW|(0,0,0,0,0,,,,)"})
 
         Using f As New frmStripSetupData
             f.ShowStrip(folder, "DEP.tmp")
             f.Show()
+            ' The window follows the mouse for the whole drag of its tool strip.
+            Dim before As Point = f.Location
+            DragBy(f.ToolStrip1, 60, 10)
+            Assert.Equal(before + New Size(60, 10), f.Location)
             Dim strip As Control = f.Controls("pbStrip")
             ' A right click on the strip, then "Departure Aerodrome" from the menu.
             Mouse(strip, "Click", MouseButtons.Right, 200, 30)
@@ -40,7 +44,9 @@ Public Class StripSetupDataTests
         Dim lines() As String = File.ReadAllLines(data)
         Assert.Equal("@ROUTE_BREAK=30", lines(0))
         Assert.StartsWith("DATA|(40,15,", lines.Single(Function(l) l.EndsWith("|%CSIGN%")))
-        Assert.StartsWith("TXT|(100,30,", lines.Single(Function(l) l.EndsWith("|RWY")))
+        ' The text keeps its circle and strikeout, and the symbol, which this editor does not edit, stays.
+        Assert.Matches("^TXT\|\(100,30,.+\|\(-16777216,1,0,1,0,0,,,,\)\|RWY$", lines.Single(Function(l) l.EndsWith("|RWY")))
+        Assert.Contains("IMG|(300,5,20,20)|ARROW|(0,0,0,0,0,,,,)", lines)
         Assert.Matches("^DATA\|\(200,\d+,\d+,\d+\)\|\(.+\)\|\(-16777216,0,0,0,0,0,,,,\)\|%DEP%$", lines.Single(Function(l) l.EndsWith("|%DEP%")))
     End Sub
 
