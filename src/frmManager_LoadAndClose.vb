@@ -141,15 +141,16 @@ Partial Public Class frmManager
         Thread.Sleep(100)
         ' delete all temp files
         If ayAllStrips.Count < 1 Then
-            Dim bRetry As Boolean = True
+            Dim bRetry As Boolean = True, nTries As Integer = 0
             While bRetry
                 Try
                     bRetry = False
-                    ' A locked file makes the delete throw. It is then retried every 10 ms with no
-                    ' limit on attempts.
+                    ' A locked file makes the delete throw. It is then retried every 10 ms, for at
+                    ' most a second, and not at all once the folder is gone.
                     My.Computer.FileSystem.DeleteDirectory(sSessionPath, FileIO.DeleteDirectoryOption.DeleteAllContents)
                 Catch ex As Exception
-                    bRetry = True : Thread.Sleep(10)
+                    nTries += 1
+                    bRetry = nTries < 100 AndAlso Directory.Exists(sSessionPath) : Thread.Sleep(10)
                 End Try
             End While
         End If

@@ -15,6 +15,7 @@ Public Class frmPrintSelect
     ''' Call signs queued for printing. HasMorePages is set from whether any remain.
     ''' </summary>
     Dim ayPrintStrips As New ArrayList
+    Dim ayCheckedStrips As New ArrayList
     Private frmMan As frmManager
 
     ''' <summary>
@@ -336,7 +337,7 @@ Public Class frmPrintSelect
         lblInfo.ForeColor = System.Drawing.Color.Black
         lblInfo.Text = " Printing ... "
         ' PrintPage removes entries as it draws, so the list is rebuilt from the tree before every
-        ' print or preview.
+        ' print or preview, and kept for each run of the document that follows.
         ayPrintStrips.Clear()
         ' First I put in an array the Callsign of the checked strips
         For Each node As TreeNode In TreeView1.Nodes
@@ -347,6 +348,7 @@ Public Class frmPrintSelect
                 End If
             Next
         Next
+        ayCheckedStrips = ayPrintStrips.Clone()
         ' Late-bound name check: the Preview button opens the preview, and the Print button opens
         ' the print dialog.
         PrintAll(sender.name = btnPreview.Name)
@@ -420,6 +422,14 @@ Public Class frmPrintSelect
 
     End Sub
 
+
+    ''' <summary>
+    ''' The preview window's own Print button runs the document again after the preview has drawn
+    ''' it, so every run starts from the checked strips.
+    ''' </summary>
+    Private Sub mPrintDocument_BeginPrint(ByVal sender As Object, ByVal e As PrintEventArgs) Handles mPrintDocument.BeginPrint
+        ayPrintStrips = ayCheckedStrips.Clone()
+    End Sub
 
     ''' <summary>
     ''' Runs once per page. Every page rescans all bays from the first strip, and progress is

@@ -243,6 +243,17 @@ Public Class BoardTests
         Choose(board, Bay(board, "00.00"), board.mnuEmptyBay)
         CloseBoard(board)
         Assert.False(Directory.Exists(session))
+
+        ' An empty session whose folder is gone by then closes too; the folder comes back after
+        ' 10 s, to end a close that waits for it.
+        board = OpenBoard()
+        session = StripManager.sSessionPath
+        Directory.Delete(session, True)
+        Dim closing As Stopwatch = Stopwatch.StartNew()
+        Using New Threading.Timer(Sub() Directory.CreateDirectory(session), Nothing, 10000, Threading.Timeout.Infinite)
+            CloseBoard(board)
+        End Using
+        Assert.InRange(closing.ElapsedMilliseconds, 0, 9000)
     End Sub
 
     <Fact>
@@ -312,6 +323,18 @@ Public Class BoardTests
         AnswerDialogs("!OK")
         f.btnPrint.PerformClick()
         Assert.Equal({False, True, False}, previews)
+
+        ' The preview window's Print button (Mono's does nothing) puts the document's own controller
+        ' back and runs it again once the preview has drawn it. That prints the strip; the job
+        ' stops once it is drawn.
+        RemoveHandler f.PrintDialog1.Document.BeginPrint, noted
+        Dim dlh4 As myFlightStrip = Strip(Application.OpenForms.OfType(Of frmManager)().Single(), "DLH4")
+        AddHandler f.PrintDialog1.Document.BeginPrint, Sub() If f.PrintPreviewDialog1.Visible Then f.PrintPreviewDialog1.BeginInvoke(New MethodInvoker(AddressOf f.PrintPreviewDialog1.Close))
+        AddHandler f.PrintDialog1.Document.PrintPage, Sub(sender, e) e.Cancel = Not sender.PrintController.IsPreview
+        f.btnPreview.PerformClick()
+        f.PrintDialog1.Document.PrintController = New Printing.StandardPrintController
+        f.PrintDialog1.Document.Print()
+        Assert.True(dlh4.AlreadyPrinted)
         ClosePrintWindowAndBoard(f)
     End Sub
 
