@@ -226,8 +226,8 @@ Partial Public Class frmManager
             If getNewStatus Then
                 AddHandler fw.DownloadStringCompleted, AddressOf Me.WhazzupStringDownloaded
                 ' sDownloadedContent is the only signal from the async handlers. It stays Nothing
-                ' until WhazzupStringDownloaded stores a result, so this loop advances only on a
-                ' successful download or on cancellation.
+                ' until WhazzupStringDownloaded stores a result, which is empty when the download
+                ' failed, so a failure is retried like a status file with no usable entry.
                 While CurrentOnlineNetwork.OnlineStatusURL <> ""
                     sDownloadedContent = Nothing
                     fw.DownloadStringAsync(New Uri(CurrentOnlineNetwork.OnlineStatusURL))
@@ -240,7 +240,7 @@ Partial Public Class frmManager
                     End While
                     Logfile("Downloaded " & CurrentOnlineNetwork.OnlineStatusURL & " Bytes:" & sDownloadedContent.Length)
                     File.WriteAllText(FilePath, sDownloadedContent)
-                    If ayWorker.Count > 0 Then ayWorker.Clear()
+                    If Not ayWorker Is Nothing Then ayWorker.Clear()
                     ayWorker = ParseStatusTxt(FilePath, WhazzupFileType)
                     If Not ayWorker Is Nothing Then
                         Exit While
@@ -528,7 +528,7 @@ Partial Public Class frmManager
     Public Sub WhazzupStringDownloaded(ByVal sender As Object, ByVal e As DownloadStringCompletedEventArgs)
         Dim bResult As Integer
         ' e.Result is read only on success, because reading it after an error or cancellation
-        ' throws.
+        ' throws. A failure gives empty content, which the worker reports and retries.
         If e.Cancelled OrElse e.Error IsNot Nothing Then
             bResult = 0
         Else
@@ -536,6 +536,8 @@ Partial Public Class frmManager
         End If
         If bResult Then
             sDownloadedContent = e.Result
+        Else
+            sDownloadedContent = ""
         End If
 
 

@@ -11,21 +11,25 @@ Public Class NetworkDownloadTests
     End Function
 
     ''' <summary>
-    ''' Runs the board's download worker on a fixed address (here a local file's URI) until it has
-    ''' parsed the data, then stops it.
+    ''' Runs the board's download worker for the given source on a fixed address (here a local
+    ''' file's URI) until done says so, or for 20 s, then stops it.
     ''' </summary>
-    Private Shared Function Download(source As String) As OnlineNetworkInterface
-        StartInTempAppData()
+    Private Shared Function Download(source As String, Optional mode As StripManager.StripDataSource = StripManager.StripDataSource.LinkIVAO,
+                                     Optional done As Func(Of OnlineNetworkInterface, Boolean) = Nothing,
+                                     Optional progress As ProgressChangedEventHandler = Nothing) As OnlineNetworkInterface
         Dim net As New OnlineNetworkInterface With {.OnlineStatusURL = New Uri(source).AbsoluteUri,
             .NetworkWhazzupFile = Path.Combine(NewTempFolder(), "whazzupIVAO.tmp")}
         StripManager.CurrentOnlineNetwork = net
-        StripManager.nManagerDataSource = StripManager.StripDataSource.LinkIVAO
+        StripManager.nManagerDataSource = mode
         Dim worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
         Dim doWork As MethodInfo = GetType(frmManager).GetMethod("bgwDownloader_DoWork", BindingFlags.NonPublic Or BindingFlags.Instance)
         AddHandler worker.DoWork, CType([Delegate].CreateDelegate(GetType(DoWorkEventHandler), New frmManager, doWork), DoWorkEventHandler)
-        worker.RunWorkerAsync(StripManager.StripDataSource.LinkIVAO)
+        If progress IsNot Nothing Then AddHandler worker.ProgressChanged, progress
+        worker.RunWorkerAsync(mode)
+        done = If(done, Function(n) n.PilotsCount > 0)
         Dim until As Date = Now.AddSeconds(20)
-        While net.PilotsCount = 0 And Now < until
+        While Not done(net) And Now < until
+            Application.DoEvents()
             Threading.Thread.Sleep(100)
         End While
         worker.CancelAsync()
@@ -45,8 +49,20 @@ Public Class NetworkDownloadTests
         File.WriteAllText(plain, data)
 
         For Each source As String In {gz, plain}
+            StartInTempAppData()
             Assert.Equal("EGLL", Download(source).Pilot("AZA123").dest)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub AStatusFileThatCannotBeHadIsReportedAndTriedAgain()
+        StartInTempAppData()
+        ' The status file kept from before names no data file, and the status address gives nothing.
+        File.WriteAllText(Path.Combine(StripManager.sRunningDataFolder, "StatusIVAO.dat"), New String("-"c, 120))
+        Dim codes As New List(Of Integer)
+        Download(Path.Combine(NewTempFolder(), "status.txt"), StripManager.StripDataSource.SourceIVAO,
+                 Function(n) codes.Contains(-999), Sub(sender, e) codes.Add(e.ProgressPercentage))
+        Assert.Contains(-999, codes)
     End Sub
 
     <Fact>
