@@ -404,9 +404,13 @@ Public Class frmStart
             If Not File.Exists(CurrentSessionIni) Then File.Copy(sLayoutTemplateFolder & System.IO.Path.DirectorySeparatorChar + lstManagers.SelectedItems(0) & ".ini", CurrentSessionIni)
 
             ' If a folder next to the template has the template's name, it is copied into the
-            ' session folder as well.
+            ' session folder as well. A second start in the same minute keeps the files there.
             If Directory.Exists(sLayoutTemplateFolder & System.IO.Path.DirectorySeparatorChar + lstManagers.SelectedItems(0)) Then
-                My.Computer.FileSystem.CopyDirectory(sLayoutTemplateFolder & System.IO.Path.DirectorySeparatorChar + lstManagers.SelectedItems(0), CurrentSessionFolder)
+                Try
+                    My.Computer.FileSystem.CopyDirectory(sLayoutTemplateFolder & System.IO.Path.DirectorySeparatorChar + lstManagers.SelectedItems(0), CurrentSessionFolder)
+                Catch ex As Exception
+
+                End Try
             End If
 
             Dim iFile As New FlightStripManager.Org.Mentalis.Files.IniReader(CurrentSessionIni)
@@ -461,13 +465,13 @@ Public Class frmStart
                 MsgBox(ex.Message & vbNewLine & vbLf & "Error Cloning Session to " & gsSessionName, MsgBoxStyle.Exclamation, sApplicationName & " Rename Existing Session")
                 Exit Sub
             End Try
+            lstSessions.SelectedItems.Clear()
+            Logfile("Started session: " & gsSessionName)
+            sMainFunction = "OpenSession"
+            Dim frmMngr As New frmManager
+            frmMngr.Show()
+            Me.Dispose()
         End If
-        lstSessions.SelectedItems.Clear()
-        Logfile("Started session: " & gsSessionName)
-        sMainFunction = "OpenSession"
-        Dim frmMngr As New frmManager
-        frmMngr.Show()
-        Me.Dispose()
     End Sub
 
     ''' <summary>

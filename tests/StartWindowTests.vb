@@ -39,6 +39,12 @@ Public Class StartWindowTests
     <Fact>
     Public Sub NewSessionCopiesTheTemplateAndItsStripSetOpensTheBoardAndComesBack()
         Dim start As frmStart = ShowStart()
+        ' The template's folder holds a picture, and a session started on it in this minute has it
+        ' already.
+        NewImage(Directory.CreateDirectory(Path.Combine(StripManager.sLayoutTemplateFolder, "TOWER")).FullName, "board.png", 50, 50, Color.SkyBlue)
+        For Each minute As Date In {Now, Now.AddMinutes(1)}
+            NewImage(Directory.CreateDirectory(Path.Combine(StripManager.sSessionsFolder, "TOWER - " & Format(minute, "yyyy\_MM\_dd - HH\_mm"))).FullName, "board.png", 50, 50, Color.SkyBlue)
+        Next
         Click(start, "btnNew_Click")
         Click(start, "btnStartNew_Click")
 
@@ -76,6 +82,11 @@ Public Class StartWindowTests
     <Fact>
     Public Sub CloneCopiesTheSessionAndOpensTheCopy()
         Dim start As frmStart = ShowStart("GROUND", "TOWER EVENING")
+        ' With no session picked, Clone opens nothing.
+        Pick(start)
+        Click(start, "btnCloneSession_Click")
+        Assert.False(start.IsDisposed)
+        Assert.Empty(Application.OpenForms.OfType(Of frmManager)())
         Pick(start, "GROUND")
         Click(start, "btnCloneSession_Click")
 
