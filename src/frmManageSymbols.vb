@@ -532,7 +532,14 @@ Partial Public Class frmManageSymbols
 
                 ' New symbol found; set it to pb
                 pb.Tag = sNewIconPath
-                pb.Image = Image.FromFile(sNewIconPath)
+                Try
+                    pb.Image = Image.FromFile(sNewIconPath)
+                Catch ex As Exception
+                    ' A file that is no image, picked under All Files, is refused as a dropped one is.
+                    pb.Tag = ""
+                    MessageBox.Show("Unknown Image Format", StripManager.sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                End Try
                 pb.Refresh()
 
                 ' pb.Tag contains a valid image; ask user to enter a symbol name
@@ -643,6 +650,7 @@ Partial Public Class frmManageSymbols
                     ' Remove folder
                     Try
                         IO.Directory.Delete(sRemFolderPath)
+                        sCurrentFolder = ""
                         Me.Tag = StripManager.sImgFolder   ' reset initial scan folder
                         LoadFolderButtons()
                         ' With no path, this lists the base folder, matching the root button that

@@ -225,7 +225,15 @@ Public Class frmStripsSetsManager
 
                 If File.Exists(sFile) Then
                     pb.Tag = sFile
-                    Dim imgBrowsed As Image = Image.FromFile(sFile)
+                    Dim imgBrowsed As Image
+                    Try
+                        imgBrowsed = Image.FromFile(sFile)
+                    Catch ex As Exception
+                        ' A file that is no image, picked under All Files, is refused as a dropped one is.
+                        pb.Tag = ""
+                        MessageBox.Show("Unknown Image Format", sApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
+                    End Try
                     pb.Image = imgBrowsed
                     pb.Refresh()
 

@@ -66,6 +66,9 @@ Public Class StripSetsTests
             DropFile(f.pb, NewImage(source, "B.png", 300, 40, Color.SkyBlue))
             AnswerDialogs("!OK")
             DropFile(f.pb, notImage)
+            ' The same file browsed for is refused too.
+            AnswerDialogs(Function() FileName(notImage), "!OK")
+            f.btnBrowse.PerformClick()
             Assert.Equal(2, f.ListView1.Items.Count)
         End Using
 

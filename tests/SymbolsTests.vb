@@ -31,6 +31,12 @@ Public Class SymbolsTests
             AnswerDialogs("syma", "!OK", "SYMB")
             DropFile(f.pb, NewImage(source, "B.png", 24, 24, Color.Blue))
             Assert.Equal(2, f.ListView1.Items.Count)
+            ' A file that is no image, browsed for under All Files, is refused.
+            Dim notAnImage As String = Path.Combine(source, "notes.txt")
+            File.WriteAllText(notAnImage, "DLH4")
+            AnswerDialogs(Function() FileName(notAnImage), "!OK")
+            f.btnBrowse.PerformClick()
+            Assert.Equal(2, f.ListView1.Items.Count)
         End Using
         Using symbol As New Bitmap(Path.Combine(group, "SYMB.png"))
             Assert.Equal(Color.Blue.ToArgb, symbol.GetPixel(5, 5).ToArgb)
@@ -54,6 +60,7 @@ Public Class SymbolsTests
         Dim group As String = Path.Combine(StripManager.sImgFolder, "GRPA")
         Directory.CreateDirectory(group)
         NewImage(group, "SYMA.png", 32, 32, Color.Red)
+        NewImage(StripManager.sImgFolder, "SYMR.png", 32, 20, Color.Red)
         Using f As New frmManageSymbols
             f.Show()
             ' A group that holds a symbol is kept.
@@ -67,6 +74,9 @@ Public Class SymbolsTests
             Raise(RadioNamed(f.flpButtons, "GRPA"), "MouseDown", RightClick(2, 2))
             f.mnuRemoveGroup.PerformClick()
             Assert.Equal(1, f.flpButtons.Controls.Count)
+            ' The base folder's symbols are shown then, and their info is found there.
+            f.ListView1.Items(0).Selected = True
+            Assert.Equal("SYMR (32 x 20 pixels)", f.lblInfo.Text)
         End Using
         Assert.False(Directory.Exists(group))
     End Sub
