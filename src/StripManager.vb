@@ -574,7 +574,7 @@ Module StripManager
         -90, 90)
         path.AddArc(New Rectangle(vObject.Width - radius, _
         vObject.Height - radius, radius, radius), 0, 90)
-        path.AddArc(New Rectangle(0, vObject.Height - 20, 20, 20), 90, 90)
+        path.AddArc(New Rectangle(0, vObject.Height - radius, radius, radius), 90, 90)
         path.CloseFigure()
         e.Graphics.DrawPath(New Pen(Color.Black, 2), path)
         ' The arcs trace the corners clockwise from the top left. The control is then clipped to

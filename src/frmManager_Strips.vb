@@ -412,6 +412,8 @@ Partial Public Class frmManager
         Dim sysCur As Bitmap = GetCursorImage(Cursors.Arrow)
         Dim gr As Graphics = Graphics.FromImage(baseImage)
         gr.DrawImageUnscaled(sysCur, halfWidth, halfHeight)
+        ' A cursor made from an icon handle does not own it, so the last drag's handle is freed here.
+        If Not Me.moveCursor Is Nothing Then DestroyIcon(Me.moveCursor.Handle)
         Me.moveCursor = New Cursor(baseImage.GetHicon())
         gr.Dispose()
         sysCur.Dispose()
@@ -426,6 +428,7 @@ Partial Public Class frmManager
         Dim sysCur As Bitmap = GetCursorImage(Cursors.No)
         Dim gr As Graphics = Graphics.FromImage(baseImage)
         gr.DrawImageUnscaled(sysCur, halfWidth, halfHeight)
+        If Not Me.nodropCursor Is Nothing Then DestroyIcon(Me.nodropCursor.Handle)
         Me.nodropCursor = New Cursor(baseImage.GetHicon())
         gr.Dispose()
         sysCur.Dispose()
@@ -455,6 +458,7 @@ Partial Public Class frmManager
         ' The plus mark sits one pixel past the lower-right corner of the arrow.
         gr.DrawImageUnscaled(plusSign, New Point(halfWidth + sysCur.Width + 1, halfHeight + sysCur.Height + 1))
         ' Convert the bitmap into a cursor.
+        If Not Me.copyCursor Is Nothing Then DestroyIcon(Me.copyCursor.Handle)
         Me.copyCursor = New Cursor(baseImage.GetHicon())
         thick_pen.Dispose()
         gplus.Dispose()
