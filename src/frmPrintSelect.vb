@@ -336,19 +336,18 @@ Public Class frmPrintSelect
         End If
         lblInfo.ForeColor = System.Drawing.Color.Black
         lblInfo.Text = " Printing ... "
-        ' PrintPage removes entries as it draws, so the list is rebuilt from the tree before every
-        ' print or preview, and kept for each run of the document that follows.
-        ayPrintStrips.Clear()
+        ' The list is rebuilt from the tree before every print or preview. Each run of the
+        ' document then starts from it, as PrintPage removes entries as it draws.
+        ayCheckedStrips.Clear()
         ' First I put in an array the Callsign of the checked strips
         For Each node As TreeNode In TreeView1.Nodes
             For Each nod As TreeNode In node.Nodes
                 If (nod.Checked) Then
-                    ayPrintStrips.Add(nod.Text)
+                    ayCheckedStrips.Add(nod.Text)
                     Debug.Print("Print:" & nod.Text) 'to Debug Window
                 End If
             Next
         Next
-        ayCheckedStrips = ayPrintStrips.Clone()
         ' Late-bound name check: the Preview button opens the preview, and the Print button opens
         ' the print dialog.
         PrintAll(sender.name = btnPreview.Name)
